@@ -1367,7 +1367,32 @@ C:
         wc.Dispose()
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        DefaultAffinity = Process.GetCurrentProcess.ProcessorAffinity
+        scrh = Screen.PrimaryScreen.Bounds.Height
+        scrw = Screen.PrimaryScreen.Bounds.Width
+        objShell = CreateObject("Shell.Application")
+        typeShell = objShell.GetType
+        AddHandler SystemEvents.SessionSwitch, AddressOf changesession
+        AddHandler SystemEvents.SessionEnding, AddressOf SystemEvents_SessionEnding
+        AddHandler SystemEvents.DisplaySettingsChanged, AddressOf DisplaySettingsChanged
+        ' Every slot gets an object, so the first settings.xml has no empty custom buttons.
+        For i As Int32 = 0 To setting.JoyStickSettings.CustomButtons.Length - 1
+            setting.JoyStickSettings.CustomButtons(i) = New CustomButton
+        Next
+        ReDim PushedCusBT(setting.JoyStickSettings.CustomButtons.Length - 1)
+        PushedButton = -2
+        Call startuploading()
+        Timer1.Start()
+        Timer2.Start()
+    End Sub
 
+    ''' <summary>
+    ''' The program works through the tray icon and its menu only, so the form is hidden again as
+    ''' soon as it is shown. The first show still raises Load.
+    ''' </summary>
+    Protected Overrides Sub SetVisibleCore(ByVal value As Boolean)
+        MyBase.SetVisibleCore(value)
+        If value Then MyBase.SetVisibleCore(False)
     End Sub
 End Class

@@ -63,7 +63,7 @@ Partial Public Class setting
     End Sub
 
     Private Sub DeviceList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeviceList.SelectedIndexChanged
-        JoyStickSettings.Enabled = True
+        a.JoyStickSettings.Enabled = True
         ' Relies on DeviceList index i naming Form1.devices(i), as filled by
         ' EnabledJoy_CheckedChanged.
         Form1.JSDevice = New Microsoft.DirectX.DirectInput.Device(Form1.devices(DeviceList.SelectedIndex).DeviceGUID)
@@ -260,17 +260,17 @@ Partial Public Class setting
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CusBtList.SelectedIndexChanged
         ' Button -1 means no button is assigned. Buttons are stored zero-based and shown
         ' one-based, so stored 0 shows as "ボタン: 1".
-        If JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button <> -1 Then
-            CusBt.Text = "ボタン: " & CStr(JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button + 1)
+        If a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button <> -1 Then
+            CusBt.Text = "ボタン: " & CStr(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button + 1)
         Else
             CusBt.Text = "ボタン: なし"
         End If
         ' Flag 0 is a window action, with Data1 holding its index 0 to 6. Flag 1 is a key
         ' combination in Data1 to Data3. Flag 2 is a program path in Data1. Flag -1 is nothing.
         ' Any other value leaves Dousa.Text as it was.
-        Select Case JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
+        Select Case a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
             Case 0
-                Select Case CInt(JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
+                Select Case CInt(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
                     Case 0
                         Dousa.Text = "ウィンドウを最小化/復帰"
                     Case 1
@@ -287,15 +287,15 @@ Partial Public Class setting
                         Dousa.Text = "ログオフ"
                 End Select
             Case 1
-                Dousa.Text = "キー: " & JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 & " + " & JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 & " + " & JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
+                Dousa.Text = "キー: " & a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 & " + " & a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 & " + " & a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
             Case 2
                 ' Only the file name is shown, so "C:\tools\a.exe" appears as "a.exe".
-                Dousa.Text = System.IO.Path.GetFileName(JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
+                Dousa.Text = System.IO.Path.GetFileName(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
             Case -1
                 Dousa.Text = "なし"
         End Select
         ' This fires Mode_SelectedIndexChanged, which writes the same value back to the entry.
-        Mode.SelectedIndex = JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode
+        Mode.SelectedIndex = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode
     End Sub
 
     Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
@@ -308,47 +308,47 @@ Partial Public Class setting
         ctust.Key2.SelectedIndex = 0
         ctust.Key3.SelectedIndex = 0
         ctust.RunOption.SelectedIndex = 0
-        If JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = -1 Then
+        If a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = -1 Then
             ctust.WindowMod.Checked = True
         Else
-            Select Case JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
+            Select Case a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
                 Case 0
                     ctust.WindowMod.Checked = True
-                    ctust.WindowModList.SelectedIndex = CInt(JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
+                    ctust.WindowModList.SelectedIndex = CInt(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
                     ' Data2 holds the checkbox as the text CStr produced in the save branch below,
                     ' read back with CBool.
-                    ctust.kakunin.Checked = CBool(JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
+                    ctust.kakunin.Checked = CBool(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
                 Case 1
                     ctust.KeySim.Checked = True
-                    ctust.Key1.SelectedItem = JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
-                    ctust.Key2.SelectedItem = JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2
-                    ctust.Key3.SelectedItem = JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
+                    ctust.Key1.SelectedItem = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
+                    ctust.Key2.SelectedItem = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2
+                    ctust.Key3.SelectedItem = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
                 Case 2
                     ctust.RunProg.Checked = True
-                    ctust.Prog.Text = JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
-                    ctust.RunOption.SelectedIndex = CInt(JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
-                    ctust.WorkingFolder.Text = JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
+                    ctust.Prog.Text = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
+                    ctust.RunOption.SelectedIndex = CInt(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
+                    ctust.WorkingFolder.Text = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
             End Select
         End If
         ' The entry changes only on OK. Each kind sets all three Data fields, so nothing from a
         ' previous kind is left behind.
         If ctust.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If ctust.WindowMod.Checked = True Then
-                JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 0
-                JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.WindowModList.SelectedIndex
-                JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = CStr(ctust.kakunin.Checked)
-                JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ""
+                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 0
+                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.WindowModList.SelectedIndex
+                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = CStr(ctust.kakunin.Checked)
+                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ""
             Else
                 If ctust.KeySim.Checked = True Then
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 1
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Key1.SelectedItem
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.Key2.SelectedItem
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.Key3.SelectedItem
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 1
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Key1.SelectedItem
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.Key2.SelectedItem
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.Key3.SelectedItem
                 Else
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 2
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Prog.Text
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.RunOption.SelectedIndex
-                    JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.WorkingFolder.Text
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 2
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Prog.Text
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.RunOption.SelectedIndex
+                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.WorkingFolder.Text
                 End If
             End If
             ' The list text is rebuilt first, then the detail labels are redrawn for the same
@@ -369,7 +369,7 @@ Partial Public Class setting
         ' Clear drops the selection, so it is saved here and restored at the end.
         Dim selectedi As Integer = CusBtList.SelectedIndex
         CusBtList.Items.Clear()
-        For Each ctb In JoyStickSettings.CustomButtons
+        For Each ctb In a.JoyStickSettings.CustomButtons
             If ctb.Button <> -1 Then
                 tb = tb & "ボタン: " & ctb.Button + 1
                 Select Case ctb.Flag
@@ -429,44 +429,44 @@ Partial Public Class setting
     Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
         ' Replaces the entry with a new CustomButton. Its default values decide what the list then
         ' shows.
-        JoyStickSettings.CustomButtons(CusBtList.SelectedIndex) = New CustomButton
+        a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex) = New CustomButton
         refreshList()
     End Sub
 
     Private Sub Mode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mode.SelectedIndexChanged
         ' Writes to whichever entry is selected at the moment, so the mode follows the current
         ' list selection.
-        JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode = CShort(Mode.SelectedIndex)
+        a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode = CShort(Mode.SelectedIndex)
     End Sub
 
     Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         ' -1 marks each function as unassigned. This matches the "なし" text that Button26_Click
         ' shows for -1.
-        JoyStickSettings.LeftButton = -1
+        a.JoyStickSettings.LeftButton = -1
         LeftClick.Text = "ボタン: なし"
-        JoyStickSettings.RightButton = -1
+        a.JoyStickSettings.RightButton = -1
         RightClick.Text = "ボタン: なし"
-        JoyStickSettings.CenterButton = -1
+        a.JoyStickSettings.CenterButton = -1
         CenterClick.Text = "ボタン: なし"
-        JoyStickSettings.TurboFunc = -1
+        a.JoyStickSettings.TurboFunc = -1
         Turbo.Text = "ボタン: なし"
-        JoyStickSettings.SlowFunc = -1
+        a.JoyStickSettings.SlowFunc = -1
         Slow.Text = "ボタン: なし"
-        JoyStickSettings.CenterFunc = -1
+        a.JoyStickSettings.CenterFunc = -1
         Center.Text = "ボタン: なし"
-        JoyStickSettings.WheelToggle = -1
+        a.JoyStickSettings.WheelToggle = -1
         Wheel.Text = "ボタン: なし"
     End Sub
 
     Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
         Dim proceslist As New processList
         ' WindowProcessOnly is handed to the dialog and stored back only on OK.
-        proceslist.CheckBox1.Checked = WindowProcessOnly
+        proceslist.CheckBox1.Checked = a.WindowProcessOnly
         If proceslist.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Adds the first selected process name. Items.Add does not check for names already in
             ' the list.
             jogai.Items.Add(proceslist.ListView1.SelectedItems.Item(0).Text)
-            WindowProcessOnly = proceslist.CheckBox1.Checked
+            a.WindowProcessOnly = proceslist.CheckBox1.Checked
         End If
         proceslist.Dispose()
     End Sub
@@ -498,7 +498,7 @@ Partial Public Class setting
     ''' </summary>
     Public Function SaveProfile(ByVal fname As String) As Boolean
         Dim setting As New JoyStickSetting
-        setting = JoyStickSettings
+        setting = a.JoyStickSettings
         setting.ExceptionPrograms = EnableException.Checked
         setting.Reverse = reverse.Checked
         setting.Device = New Guid
@@ -537,7 +537,7 @@ Partial Public Class setting
                 Application.StartupPath & "\Profiles\" & fname & ".xml", IO.FileMode.Open)
         setting = DirectCast(SerializbleData.Deserialize(fstream), JoyStickSetting)
         fstream.Close()
-        JoyStickSettings = setting
+        a.JoyStickSettings = setting
     End Sub
 
     ''' <summary>
@@ -548,47 +548,47 @@ Partial Public Class setting
             LoadProfile(CStr(ProfileList.SelectedItem))
         End If
         CusBtList.Items.Clear()
-        reverse.Checked = JoyStickSettings.Reverse
+        reverse.Checked = a.JoyStickSettings.Reverse
         ' Each function shows "なし" for -1, and otherwise its zero-based button plus one.
-        If JoyStickSettings.LeftButton = -1 Then
+        If a.JoyStickSettings.LeftButton = -1 Then
             LeftClick.Text = "ボタン: なし"
         Else
-            LeftClick.Text = "ボタン: " & JoyStickSettings.LeftButton + 1
+            LeftClick.Text = "ボタン: " & a.JoyStickSettings.LeftButton + 1
         End If
-        If JoyStickSettings.RightButton = -1 Then
+        If a.JoyStickSettings.RightButton = -1 Then
             RightClick.Text = "ボタン: なし"
         Else
-            RightClick.Text = "ボタン: " & JoyStickSettings.RightButton + 1
+            RightClick.Text = "ボタン: " & a.JoyStickSettings.RightButton + 1
         End If
-        If JoyStickSettings.CenterButton = -1 Then
+        If a.JoyStickSettings.CenterButton = -1 Then
             CenterClick.Text = "ボタン: なし"
         Else
-            CenterClick.Text = "ボタン: " & JoyStickSettings.CenterButton + 1
+            CenterClick.Text = "ボタン: " & a.JoyStickSettings.CenterButton + 1
         End If
-        If JoyStickSettings.TurboFunc = -1 Then
+        If a.JoyStickSettings.TurboFunc = -1 Then
             Turbo.Text = "ボタン: なし"
         Else
-            Turbo.Text = "ボタン: " & JoyStickSettings.TurboFunc + 1
+            Turbo.Text = "ボタン: " & a.JoyStickSettings.TurboFunc + 1
         End If
-        If JoyStickSettings.SlowFunc = -1 Then
+        If a.JoyStickSettings.SlowFunc = -1 Then
             Slow.Text = "ボタン: なし"
         Else
-            Slow.Text = "ボタン: " & JoyStickSettings.SlowFunc + 1
+            Slow.Text = "ボタン: " & a.JoyStickSettings.SlowFunc + 1
         End If
-        If JoyStickSettings.CenterFunc = -1 Then
+        If a.JoyStickSettings.CenterFunc = -1 Then
             Center.Text = "ボタン: なし"
         Else
-            Center.Text = "ボタン: " & JoyStickSettings.CenterFunc + 1
+            Center.Text = "ボタン: " & a.JoyStickSettings.CenterFunc + 1
         End If
-        If JoyStickSettings.WheelToggle = -1 Then
+        If a.JoyStickSettings.WheelToggle = -1 Then
             Wheel.Text = "ボタン: なし"
         Else
-            Wheel.Text = "ボタン: " & JoyStickSettings.WheelToggle + 1
+            Wheel.Text = "ボタン: " & a.JoyStickSettings.WheelToggle + 1
         End If
         Dim ctb As New CustomButton
         Dim tb As String = ""
 
-        For Each ctb In JoyStickSettings.CustomButtons
+        For Each ctb In a.JoyStickSettings.CustomButtons
             If ctb.Button <> -1 Then
                 tb = tb & "ボタン: " & ctb.Button + 1
                 Select Case ctb.Flag
@@ -625,9 +625,9 @@ Partial Public Class setting
         CusBtList.SelectedIndex = 0
         ' TrackBar.Value throws if the stored value lies outside the trackbar's Minimum to
         ' Maximum.
-        TrackBar1.Value = JoyStickSettings.Collection
-        EnableException.Checked = JoyStickSettings.ExceptionPrograms
-        SelectedProfile = CStr(ProfileList.SelectedItem)
+        TrackBar1.Value = a.JoyStickSettings.Collection
+        EnableException.Checked = a.JoyStickSettings.ExceptionPrograms
+        a.SelectedProfile = CStr(ProfileList.SelectedItem)
     End Sub
 
     ''' <summary>
@@ -637,44 +637,44 @@ Partial Public Class setting
     ''' </summary>
     Private Sub Button29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = Module1.UpRight.RunOption
-        st.WorkingFolder.Text = Module1.UpRight.WorkingFolder
+        st.RunOption.SelectedIndex = a.UpRight.RunOption
+        st.WorkingFolder.Text = a.UpRight.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Module1.UpRight.RunOption = st.RunOption.SelectedIndex
-            Module1.UpRight.WorkingFolder = st.WorkingFolder.Text
+            a.UpRight.RunOption = st.RunOption.SelectedIndex
+            a.UpRight.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub
 
     Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = Module1.UpLeft.RunOption
-        st.WorkingFolder.Text = Module1.UpLeft.WorkingFolder
+        st.RunOption.SelectedIndex = a.UpLeft.RunOption
+        st.WorkingFolder.Text = a.UpLeft.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Module1.UpLeft.RunOption = st.RunOption.SelectedIndex
-            Module1.UpLeft.WorkingFolder = st.WorkingFolder.Text
+            a.UpLeft.RunOption = st.RunOption.SelectedIndex
+            a.UpLeft.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub
 
     Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = Module1.DownRight.RunOption
-        st.WorkingFolder.Text = Module1.DownRight.WorkingFolder
+        st.RunOption.SelectedIndex = a.DownRight.RunOption
+        st.WorkingFolder.Text = a.DownRight.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Module1.DownRight.RunOption = st.RunOption.SelectedIndex
-            Module1.DownRight.WorkingFolder = st.WorkingFolder.Text
+            a.DownRight.RunOption = st.RunOption.SelectedIndex
+            a.DownRight.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub
 
     Private Sub Button30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button30.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = Module1.DownLeft.RunOption
-        st.WorkingFolder.Text = Module1.DownLeft.WorkingFolder
+        st.RunOption.SelectedIndex = a.DownLeft.RunOption
+        st.WorkingFolder.Text = a.DownLeft.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Module1.DownLeft.RunOption = st.RunOption.SelectedIndex
-            Module1.DownLeft.WorkingFolder = st.WorkingFolder.Text
+            a.DownLeft.RunOption = st.RunOption.SelectedIndex
+            a.DownLeft.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub

@@ -66,6 +66,12 @@ Partial Public Class setting
     Friend WithEvents Button32 As System.Windows.Forms.Button
 
     ''' <summary>
+    ''' The settings this dialog edits: loadsetting reads them from settings.xml and savesetting
+    ''' writes them back.
+    ''' </summary>
+    Dim a As GeneralSettings = New GeneralSettings
+
+    ''' <summary>
     ''' Fills the form from settings.xml; without that file, only the profile list and the corner
     ''' defaults are set.
     ''' </summary>
@@ -92,11 +98,11 @@ Partial Public Class setting
         If File.Exists(Application.StartupPath + "\settings.xml") Then
             Ser = New XmlSerializer(GetType(GeneralSettings))
             Stream = New FileStream(Application.StartupPath + "\Settings.xml", FileMode.Open)
-            _setting = CType(Ser.Deserialize(Stream), GeneralSettings)
+            a = CType(Ser.Deserialize(Stream), GeneralSettings)
             Stream.Close()
             ' This reads as (FileVersion = "1.0.6") = False, so any version string other than
             ' exactly "1.0.6" triggers the prompt.
-            If _setting.FileVersion = "1.0.6" = False Then
+            If a.FileVersion = "1.0.6" = False Then
                 If MsgBox("既存の設定ファイルのファイルバージョンが違います。" + ControlChars.NewLine + _
                           "このまま続行すると、本ソフトの動作が不安定になったり、予期せぬ動作をする恐れがあります。" + ControlChars.NewLine + ControlChars.NewLine + _
                           "「はい」をクリックすると、この設定ファイルの内容を維持したままファイルバージョンを修正します。" + ControlChars.NewLine + _
@@ -106,27 +112,27 @@ Partial Public Class setting
                     Me.Dispose()
                     End
                 End If
-                _setting.FileVersion = "1.0.6"
+                a.FileVersion = "1.0.6"
                 ' FileMode.Create truncates the file, and the loaded values are written back under
                 ' the new version.
                 Stream = New FileStream(Application.StartupPath + "\settings.xml", FileMode.Create)
-                Ser.Serialize(Stream, _setting)
+                Ser.Serialize(Stream, a)
                 Stream.Close()
             End If
             For i = 0 To Environment.ProcessorCount - 1
                 CoreList.Items.Add("Core " + Convert.ToString(i))
             Next
-            CheckNew.Checked = _setting.AutoCheckVersion
+            CheckNew.Checked = a.AutoCheckVersion
             ' Saved priority indices must lie within each combo's item count, or setting
             ' SelectedIndex throws.
-            AppPriority.SelectedIndex = _setting.ApplicationPriority
-            MousePriority.SelectedIndex = _setting.MouseActionPriority
-            JoyStickPriority.SelectedIndex = _setting.JSaMPriority
-            CoreList.SelectedIndex = _setting.SelectedCore
-            If _setting.SingleCoreMode Then
+            AppPriority.SelectedIndex = a.ApplicationPriority
+            MousePriority.SelectedIndex = a.MouseActionPriority
+            JoyStickPriority.SelectedIndex = a.JSaMPriority
+            CoreList.SelectedIndex = a.SelectedCore
+            If a.SingleCoreMode Then
                 ' Single-core mode shows as on when the machine has more than one processor, or
                 ' when the saved core is not below the processor count.
-                If Environment.ProcessorCount > 1 Or Environment.ProcessorCount <= _setting.SelectedCore Then
+                If Environment.ProcessorCount > 1 Or Environment.ProcessorCount <= a.SelectedCore Then
                     ForceSingleCore.Checked = True
                     professionalSetting.Enabled = True
                 Else
@@ -137,35 +143,35 @@ Partial Public Class setting
                 ForceSingleCore.Checked = False
                 professionalSetting.Enabled = False
             End If
-            SyncBoth.Checked = _setting.SyncValue
+            SyncBoth.Checked = a.SyncValue
             Dim s1 As String
             ' SelectedProfile must be stored in that same form (no folder, no .xml) to match a
             ' list entry.
-            ProfileList.SelectedItem = _setting.SelectedProfile
-            UpRightSet.SelectedIndex = _setting.UpRight.Setting
-            UpRightprog.Text = _setting.UpRight.ProgPath
-            upright.Checked = _setting.UpRight.Checked
-            UpLeftSet.SelectedIndex = _setting.UpLeft.Setting
-            UpLeftprog.Text = _setting.UpLeft.ProgPath
-            upleft.Checked = _setting.UpLeft.Checked
-            DownRightSet.SelectedIndex = _setting.DownRight.Setting
-            DownRightprog.Text = _setting.DownRight.ProgPath
-            downright.Checked = _setting.DownRight.Checked
-            DownLeftSet.SelectedIndex = _setting.DownLeft.Setting
-            DownLeftprog.Text = _setting.DownLeft.ProgPath
-            downleft.Checked = _setting.DownLeft.Checked
-            EnableSE.Checked = _setting.EnableSoundEffect
-            SEPath.Text = _setting.SoundEffect
+            ProfileList.SelectedItem = a.SelectedProfile
+            UpRightSet.SelectedIndex = a.UpRight.Setting
+            UpRightprog.Text = a.UpRight.ProgPath
+            upright.Checked = a.UpRight.Checked
+            UpLeftSet.SelectedIndex = a.UpLeft.Setting
+            UpLeftprog.Text = a.UpLeft.ProgPath
+            upleft.Checked = a.UpLeft.Checked
+            DownRightSet.SelectedIndex = a.DownRight.Setting
+            DownRightprog.Text = a.DownRight.ProgPath
+            downright.Checked = a.DownRight.Checked
+            DownLeftSet.SelectedIndex = a.DownLeft.Setting
+            DownLeftprog.Text = a.DownLeft.ProgPath
+            downleft.Checked = a.DownLeft.Checked
+            EnableSE.Checked = a.EnableSoundEffect
+            SEPath.Text = a.SoundEffect
             ' Setting Checked raises CheckedChanged only when the value changes, so the handler is
             ' called directly to sync dependent controls; handlers must accept Nothing arguments.
             EnableSE_CheckedChanged(Nothing, Nothing)
-            xsize.Value = _setting.X_Size
-            ysize.Value = _setting.Y_Size
-            DelayTime.Value = _setting.DelayTime
-            exception.Checked = _setting.EnableException
+            xsize.Value = a.X_Size
+            ysize.Value = a.Y_Size
+            DelayTime.Value = a.DelayTime
+            exception.Checked = a.EnableException
             ' Clearing first keeps a second load from duplicating entries.
             jogai.Items.Clear()
-            For Each s1 In _setting.Exception
+            For Each s1 In a.Exception
                 ' This reads as (s1 = Nothing) <> True; VB treats Nothing as equal to "", so both
                 ' null and empty entries are skipped.
                 If s1 = Nothing <> True Then
@@ -178,46 +184,46 @@ Partial Public Class setting
             upright_CheckedChanged(Nothing, Nothing)
             downleft_CheckedChanged(Nothing, Nothing)
             downright_CheckedChanged(Nothing, Nothing)
-            GroupBox1.Enabled = _setting.JoyStickSettings.Enabled
-            EnabledJoy.Checked = _setting.JoyStickSettings.Enabled
-            reverse.Checked = _setting.JoyStickSettings.Reverse
-            Margin.SelectedIndex = _setting.JoyStickSettings.Margin
+            GroupBox1.Enabled = a.JoyStickSettings.Enabled
+            EnabledJoy.Checked = a.JoyStickSettings.Enabled
+            reverse.Checked = a.JoyStickSettings.Reverse
+            Margin.SelectedIndex = a.JoyStickSettings.Margin
             ' -1 means no button is assigned; stored indices are zero-based and shown one-based,
             ' so index 0 displays as 1.
-            If _setting.JoyStickSettings.LeftButton = (-1) Then
+            If a.JoyStickSettings.LeftButton = (-1) Then
                 LeftClick.Text = "ボタン: なし"
             Else
-                LeftClick.Text = "ボタン: " + Convert.ToString(_setting.JoyStickSettings.LeftButton + 1)
+                LeftClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.LeftButton + 1)
             End If
-            If _setting.JoyStickSettings.RightButton = (-1) Then
+            If a.JoyStickSettings.RightButton = (-1) Then
                 RightClick.Text = "ボタン: なし"
             Else
-                RightClick.Text = "ボタン: " + Convert.ToString(_setting.JoyStickSettings.RightButton + 1)
+                RightClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.RightButton + 1)
             End If
-            If _setting.JoyStickSettings.CenterButton = (-1) Then
+            If a.JoyStickSettings.CenterButton = (-1) Then
                 CenterClick.Text = "ボタン: なし"
             Else
-                CenterClick.Text = "ボタン: " + Convert.ToString(_setting.JoyStickSettings.CenterButton + 1)
+                CenterClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.CenterButton + 1)
             End If
-            If _setting.JoyStickSettings.TurboFunc = (-1) Then
+            If a.JoyStickSettings.TurboFunc = (-1) Then
                 Turbo.Text = "ボタン: なし"
             Else
-                Turbo.Text = "ボタン: " + Convert.ToString(_setting.JoyStickSettings.TurboFunc + 1)
+                Turbo.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.TurboFunc + 1)
             End If
-            If _setting.JoyStickSettings.SlowFunc = (-1) Then
+            If a.JoyStickSettings.SlowFunc = (-1) Then
                 Slow.Text = "ボタン: なし"
             Else
-                Slow.Text = "ボタン: " + Convert.ToString(_setting.JoyStickSettings.SlowFunc + 1)
+                Slow.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.SlowFunc + 1)
             End If
-            If _setting.JoyStickSettings.CenterFunc = (-1) Then
+            If a.JoyStickSettings.CenterFunc = (-1) Then
                 Center.Text = "ボタン: なし"
             Else
-                Center.Text = "ボタン: " + Convert.ToString(_setting.JoyStickSettings.CenterFunc + 1)
+                Center.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.CenterFunc + 1)
             End If
-            If _setting.JoyStickSettings.WheelToggle = (-1) Then
+            If a.JoyStickSettings.WheelToggle = (-1) Then
                 Wheel.Text = "ボタン: なし"
             Else
-                Wheel.Text = "ボタン: " + Convert.ToString(_setting.JoyStickSettings.WheelToggle + 1)
+                Wheel.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.WheelToggle + 1)
             End If
             Dim s As String
             ' The new instance is replaced by each loop item; it is never read itself.
@@ -225,7 +231,7 @@ Partial Public Class setting
             s = ""
             ' One combo entry is added per custom button, in order, so a CusBtList index is also
             ' an index into CustomButtons.
-            For Each bt In _setting.JoyStickSettings.CustomButtons
+            For Each bt In a.JoyStickSettings.CustomButtons
                 If bt.Button <> (-1) Then
                     s = s + "ボタン: " + Convert.ToString(bt.Button + 1)
                     ' Flag 0 maps Data1 to a fixed action (0 to 6); Data1 outside that range, or
@@ -265,8 +271,8 @@ Partial Public Class setting
             ' SelectedIndex = 0 throws if CustomButtons was empty, because the combo then has no
             ' items.
             CusBtList.SelectedIndex = 0
-            TrackBar1.Value = _setting.JoyStickSettings.Collection
-            EnableException.Checked = _setting.JoyStickSettings.ExceptionPrograms
+            TrackBar1.Value = a.JoyStickSettings.Collection
+            EnableException.Checked = a.JoyStickSettings.ExceptionPrograms
             EnabledJoy_CheckedChanged(Nothing, Nothing)
         End If
     End Sub
