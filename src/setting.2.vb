@@ -234,7 +234,7 @@ Partial Public Class setting
         End If
     End Sub
 
-    Private Sub jogai_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs)
+    Private Sub jogai_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles jogai.HelpRequested
         Help.ShowPopup(Me, "ここに登録されているプログラムが起動中は、本ソフトは動作を停止します。", Control.MousePosition)
     End Sub
 

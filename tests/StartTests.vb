@@ -1,3 +1,5 @@
+Imports Microsoft.Win32
+
 Public Class StartTests
     Inherits ProgramTest
 
@@ -16,5 +18,97 @@ Public Class StartTests
         Assert.Equal("Window Hideman", Form.NotifyIcon1.Text)
         Assert.False(Form.Visible)
         Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SettingsOfAnotherVersionAreDeletedWhenTheUserAgrees()
+        Dim old As WindowSlider.GeneralSettings = Defaults()
+        old.FileVersion = "1.0.5"
+        old.X_Size = 40
+        Save(old)
+        IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "Profiles"))
+        IO.File.WriteAllText(IO.Path.Combine(Folder, "Profiles", "pad.xml"), "")
+        Answer(DialogResult.Yes)
+        Start()
+        Assert.StartsWith("既存の設定ファイルのファイルバージョンが違います。", Messages(0))
+        Assert.False(IO.Directory.Exists(IO.Path.Combine(Folder, "Profiles")))
+        Assert.Equal("1.0.6", Saved().FileVersion)
+        Assert.Equal(15, Saved().X_Size)
+    End Sub
+
+    <Fact>
+    Public Sub DoubleClickOnTheIconTogglesDisabledAndSavesIt()
+        Start(Defaults())
+        Dim click As New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)
+        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        Assert.True(Saved().Disabled)
+        Assert.Equal("Window Hideman - 無効", Form.NotifyIcon1.Text)
+        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        Assert.False(Saved().Disabled)
+        Assert.Equal("Window Hideman", Form.NotifyIcon1.Text)
+    End Sub
+
+    <Fact>
+    Public Sub StartupMenuAddsAndRemovesTheRunValue()
+        Dim run As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+        Start(Defaults())
+        Form.startupmenu.PerformClick()
+        Assert.Equal("""" & Application.ExecutablePath & """", run.GetValue("WindowHideman"))
+        Assert.True(Form.startupmenu.Checked)
+        Start()
+        Assert.True(Form.startupmenu.Checked)
+        Form.startupmenu.PerformClick()
+        Assert.Null(run.GetValue("WindowHideman"))
+        Assert.False(Form.startupmenu.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub PriorityAndACoreBeyondTheProcessorsAreApplied()
+        Dim s As WindowSlider.GeneralSettings = Defaults()
+        s.ApplicationPriority = 1
+        s.SingleCoreMode = True
+        s.SelectedCore = Environment.ProcessorCount
+        Dim affinity As IntPtr = Process.GetCurrentProcess.ProcessorAffinity
+        Try
+            Start(s)
+            Assert.Equal(ProcessPriorityClass.BelowNormal, Process.GetCurrentProcess.PriorityClass)
+            Assert.StartsWith("このコンピュータに実装されているプロセッサ数よりも大きい値", Messages(0))
+            Assert.Equal(affinity, Process.GetCurrentProcess.ProcessorAffinity)
+        Finally
+            Process.GetCurrentProcess.PriorityClass = ProcessPriorityClass.Normal
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SessionLockDisablesAndUnlockEnables()
+        Start(Defaults())
+        Dim setting As Reflection.FieldInfo = GetType(WindowSlider.Form1).GetField("setting", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Run(Form, "changesession", Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionLock))
+        Assert.True(DirectCast(setting.GetValue(Nothing), WindowSlider.GeneralSettings).Disabled)
+        Run(Form, "changesession", Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionUnlock))
+        Assert.False(DirectCast(setting.GetValue(Nothing), WindowSlider.GeneralSettings).Disabled)
+    End Sub
+
+    ''' <summary>
+    ''' 終了 ends the process, so the program runs on its own here and a person's clicks reach its
+    ''' tray menu through xdotool.
+    ''' </summary>
+    <Fact>
+    Public Sub ExitMenuItemEndsTheProgram()
+        Save(Defaults())
+        Const icons As String = "for w in $(xdotool search --onlyvisible --name ''); do xwininfo -id $w | grep -q 'geometry 24x24' && echo $w; done | sort"
+        Dim before As String = Command(icons)
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", "WindowSlider.exe") With {.UseShellExecute = False, .WorkingDirectory = Folder})
+            Dim icon As String = ""
+            WaitFor(Function()
+                        icon = Command(icons & " | comm -23 - <(echo '" & before & "') | head -1")
+                        Return icon <> ""
+                    End Function)
+            Command("xdotool mousemove --window " & icon & " 12 12 click 3; sleep 1")
+            Dim menu As String = Command("for w in $(xdotool search --onlyvisible --name ''); do xwininfo -id $w | grep -q 'geometry 224x121' && echo $w; done | head -1")
+            Command("xdotool mousemove --window " & menu & " 100 106; sleep 0.3; xdotool click 1")
+            Assert.True(program.WaitForExit(10000))
+            Assert.Equal(before, Command(icons))
+        End Using
     End Sub
 End Class

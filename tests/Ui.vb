@@ -132,6 +132,31 @@ Public MustInherit Class ProgramTest
         End While
     End Sub
 
+    ''' <summary>
+    ''' Pumps this thread's messages for a while, so that the program's timers run.
+    ''' </summary>
+    Protected Shared Sub Pump(ByVal milliseconds As Integer)
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(milliseconds)
+        While DateTime.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' Runs a bash command line, as a person would type it, and returns what it printed.
+    ''' </summary>
+    Protected Shared Function Command(ByVal line As String) As String
+        Dim info As New ProcessStartInfo("bash") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(info)
+            p.StandardInput.Write(line)
+            p.StandardInput.Close()
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output.Trim()
+        End Using
+    End Function
+
     Protected Shared Function Pending() As Integer
         SyncLock Answers
             Return Answers.Count
@@ -154,7 +179,7 @@ Public MustInherit Class ProgramTest
             Messages.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
         End SyncLock
         For Each b As Button In DirectCast(box.GetType().GetField("buttons", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box), Button())
-            If b IsNot Nothing AndAlso (b.DialogResult = result Or result = DialogResult.None) Then
+            If b IsNot Nothing AndAlso (b.Text = result.ToString() Or result = DialogResult.None) Then
                 b.PerformClick()
                 Exit For
             End If
