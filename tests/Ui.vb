@@ -13,6 +13,7 @@ Public MustInherit Class ProgramTest
     Public Shared ReadOnly Folder As String = Application.StartupPath
     Public Shared ReadOnly Site As String = IO.Path.Combine(Folder, "site", "software")
     Private Shared UpdateSite As Process
+    Protected Shared ReadOnly SiteLog As String = IO.Path.Combine(Folder, "site.log")
     Private Shared ReadOnly Answers As New List(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
     Private Shared ReadOnly Handled As New HashSet(Of Form)
     Private Shared ReadOnly Scanner As New Threading.Timer(AddressOf Scan, Nothing, 50, 50)
@@ -38,10 +39,20 @@ Public MustInherit Class ProgramTest
         IO.Directory.CreateDirectory(Site)
         IO.File.WriteAllText(IO.Path.Combine(Site, "wh_ver.dat"), Application.ProductVersion)
         If UpdateSite Is Nothing Then
-            UpdateSite = Process.Start("mono", """" & IO.Path.Combine(Folder, "UpdateSite.exe") & """ """ & IO.Path.Combine(Folder, "site") & """ " & New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port)
-            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() UpdateSite.Kill()
+            Dim info As New ProcessStartInfo("mono", """" & IO.Path.Combine(Folder, "UpdateSite.exe") & """ """ & IO.Path.Combine(Folder, "site") & """ " & New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port) With {.UseShellExecute = False}
+            info.EnvironmentVariables("STUB_LOG") = SiteLog
+            UpdateSite = Process.Start(info)
             Threading.Thread.Sleep(1000)
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Takes the update site down; the next test starts it again.
+    ''' </summary>
+    Protected Shared Sub StopUpdateSite()
+        UpdateSite.Kill()
+        UpdateSite.WaitForExit()
+        UpdateSite = Nothing
     End Sub
 
     ''' <summary>
@@ -223,7 +234,7 @@ Public MustInherit Class ProgramTest
         If Form IsNot Nothing Then
             Dim getjoy As Threading.Thread = DirectCast(Field(Form, "getjoy"), Threading.Thread)
             If getjoy IsNot Nothing Then getjoy.Abort()
-            WindowSlider.My.MyProject.Forms.Form1 = Nothing
+            Form.Dispose()
         End If
     End Sub
 End Class
