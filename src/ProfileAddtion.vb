@@ -7,9 +7,9 @@ Public Class ProfileAddtion
             MsgBox("名前を入力してください。", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        ' The relative path resolves against the current working directory. An existing file with
-        ' this name blocks the name.
-        If File.Exists("Profiles\" & TextBox1.Text & ".xml") Then
+        ' Profiles are kept under the program's folder. An existing file with this name blocks the
+        ' name.
+        If File.Exists(Application.StartupPath & "\Profiles\" & TextBox1.Text & ".xml") Then
             MsgBox("同じ名前のプロファイルが存在しています。別の名前を指定してください。", MsgBoxStyle.Exclamation)
             Return
         End If

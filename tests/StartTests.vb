@@ -96,19 +96,25 @@ Public Class StartTests
     <Fact>
     Public Sub ExitMenuItemEndsTheProgram()
         Save(Defaults())
-        Const icons As String = "for w in $(xdotool search --onlyvisible --name ''); do xwininfo -id $w | grep -q 'geometry 24x24' && echo $w; done | sort"
-        Dim before As String = Command(icons)
+        ' Visible windows as "id widthxheight", and those that were not there before.
+        Const windows As String = "for w in $(xdotool search --onlyvisible --name ''); do echo $w $(xwininfo -id $w | grep -o 'geometry [0-9]*x[0-9]*' | cut -c10-); done | sort"
+        Dim before As String = Command(windows)
+        Dim added As String = windows & " | comm -23 - <(echo '" & before & "') | grep "
         Using program As Process = Process.Start(New ProcessStartInfo("mono", "WindowSlider.exe") With {.UseShellExecute = False, .WorkingDirectory = Folder})
             Dim icon As String = ""
             WaitFor(Function()
-                        icon = Command(icons & " | comm -23 - <(echo '" & before & "') | head -1")
+                        icon = Command(added & "' 24x24$' | head -1 | cut -d' ' -f1")
                         Return icon <> ""
                     End Function)
-            Command("xdotool mousemove --window " & icon & " 12 12 click 3; sleep 1")
-            Dim menu As String = Command("for w in $(xdotool search --onlyvisible --name ''); do xwininfo -id $w | grep -q 'geometry 224x121' && echo $w; done | head -1")
-            Command("xdotool mousemove --window " & menu & " 100 106; sleep 0.3; xdotool click 1")
+            Dim menu() As String = {}
+            WaitFor(Function()
+                        menu = Command("xdotool mousemove --window " & icon & " 12 12 click 3; sleep 1; " & added & "' [0-9][0-9][0-9]x[0-9][0-9][0-9]$' | head -1").Split(" "c, "x"c)
+                        Return menu.Length = 3
+                    End Function)
+            ' 終了 is the menu's last item.
+            Command("sleep 0.5; xdotool mousemove --window " & menu(0) & " 60 " & (CInt(menu(2)) - 15) & "; sleep 0.3; xdotool click 1")
             Assert.True(program.WaitForExit(10000))
-            Assert.Equal(before, Command(icons))
+            Assert.Equal(before, Command(windows))
         End Using
     End Sub
 End Class

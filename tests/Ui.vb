@@ -21,6 +21,7 @@ Public MustInherit Class ProgramTest
     ''' Texts of the message boxes shown during the test, in order.
     ''' </summary>
     Protected Shared ReadOnly Messages As New List(Of String)
+    Private Shared ReadOnly Failures As New List(Of Exception)
     Protected ReadOnly LogFile As String = IO.Path.GetTempFileName()
     Protected ReadOnly StateFile As String = IO.Path.GetTempFileName()
     Protected Form As WindowSlider.Form1
@@ -42,6 +43,7 @@ Public MustInherit Class ProgramTest
             Dim info As New ProcessStartInfo("mono", """" & IO.Path.Combine(Folder, "UpdateSite.exe") & """ """ & IO.Path.Combine(Folder, "site") & """ " & New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port) With {.UseShellExecute = False}
             info.EnvironmentVariables("STUB_LOG") = SiteLog
             UpdateSite = Process.Start(info)
+            AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() If UpdateSite IsNot Nothing Then UpdateSite.Kill()
             Threading.Thread.Sleep(1000)
         End If
     End Sub
@@ -127,7 +129,16 @@ Public MustInherit Class ProgramTest
 
     Private Shared Sub Expect(Of T As Form)(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of T))
         SyncLock Answers
-            Answers.Add(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(match, Sub(f) act(DirectCast(f, T))))
+            Answers.Add(New KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form))(match,
+                Sub(f)
+                    ' A failure here would leave the dialog open; it is kept for the test and the dialog closed.
+                    Try
+                        act(DirectCast(f, T))
+                    Catch ex As Exception
+                        Failures.Add(ex)
+                        f.Close()
+                    End Try
+                End Sub))
         End SyncLock
     End Sub
 
@@ -235,6 +246,14 @@ Public MustInherit Class ProgramTest
             Dim getjoy As Threading.Thread = DirectCast(Field(Form, "getjoy"), Threading.Thread)
             If getjoy IsNot Nothing Then getjoy.Abort()
             Form.Dispose()
+        End If
+        ' Finalizers that reach the X server have to run while it is still there.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+        If Failures.Count > 0 Then
+            Dim failure As Exception = Failures(0)
+            Failures.Clear()
+            Throw New Exception("A dialog's answer failed", failure)
         End If
     End Sub
 End Class
