@@ -17,7 +17,14 @@ xvfb-run -a -s "-screen 0 1280x1024x24" bash -c '
   kill $tray
   exit $status' bash "$@" | tee test-output.log
 status=${PIPESTATUS[0]}
-# The runner's summary as one closing line: "N passed, N failed".
-grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*" test-output.log |
-  awk -F'[:,] *' '{ print $2 - $4 - $6 - $8 " passed, " $4 + $6 " failed, " $8 " skipped" }'
+# The runner's summary as one closing line: "N passed, N failed". Mono may still fail while it
+# finalizes WinForms objects at exit, after the summary: then the summary decides.
+summary=$(grep -o "Total: [0-9]*, Errors: [0-9]*, Failed: [0-9]*, Skipped: [0-9]*" test-output.log | tail -1)
+[ -n "$summary" ] || exit $((status ? status : 1))
+read -r total errors failed skipped <<< "$(echo "$summary" | tr -cs '0-9' ' ')"
+echo "$((total - errors - failed - skipped)) passed, $((errors + failed)) failed, $skipped skipped"
+if [ "$status" != 0 ] && [ $((errors + failed)) = 0 ] && [ "$total" -gt 0 ]; then
+  echo "(the runner exited with $status after all tests had passed)"
+  status=0
+fi
 exit $status

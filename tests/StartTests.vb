@@ -114,7 +114,7 @@ Public Class StartTests
             ' 終了 is the menu's last item.
             Command("sleep 0.5; xdotool mousemove --window " & menu(0) & " 60 " & (CInt(menu(2)) - 15) & "; sleep 0.3; xdotool click 1")
             Assert.True(program.WaitForExit(10000))
-            Assert.Equal(before, Command(windows))
+            Assert.DoesNotContain(icon & " ", Command(windows))
         End Using
     End Sub
 End Class

@@ -62,6 +62,7 @@ Public MustInherit Class ProgramTest
     ''' </summary>
     Protected Function Start(Optional ByVal settings As WindowSlider.GeneralSettings = Nothing) As WindowSlider.Form1
         If settings IsNot Nothing Then Save(settings)
+        Close()
         WindowSlider.My.MyProject.Forms.Form1 = Nothing
         Form = WindowSlider.My.MyProject.Forms.Form1
         Form.Show()
@@ -240,16 +241,22 @@ Public MustInherit Class ProgramTest
         End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' Ends the started form and its polling thread.
+    ''' </summary>
+    Private Sub Close()
+        If Form Is Nothing Then Return
+        Dim getjoy As Threading.Thread = DirectCast(Field(Form, "getjoy"), Threading.Thread)
+        If getjoy IsNot Nothing Then getjoy.Abort()
+        ' Mono's NotifyIcon does not join the form's components, so it is disposed on its own.
+        Form.NotifyIcon1.Dispose()
+        Form.Dispose()
+        Form = Nothing
+    End Sub
+
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
         IO.File.Delete(StateFile)
-        If Form IsNot Nothing Then
-            Dim getjoy As Threading.Thread = DirectCast(Field(Form, "getjoy"), Threading.Thread)
-            If getjoy IsNot Nothing Then getjoy.Abort()
-            Form.Dispose()
-        End If
-        ' Finalizers that reach the X server have to run while it is still there.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
+        Close()
         If Failures.Count > 0 Then
             Dim failure As Exception = Failures(0)
             Failures.Clear()
