@@ -129,4 +129,22 @@ Public Class JoystickTests
         Assert.True(background)
         Assert.Equal({"user32.ExitWindowsEx 8 0"}, Logged("user32.ExitWindowsEx"))
     End Sub
+
+    <Fact>
+    Public Sub ControllerRestsWhileAnExceptionProgramRuns()
+        Dim s As WindowSlider.GeneralSettings = Controller()
+        s.JoyStickSettings.ExceptionPrograms = True
+        s.Exception(0) = "sleep"
+        Hold(0, 0)
+        Start(s)
+        Using sleeper As Process = Process.Start("sleep", "30")
+            Pump(500)
+            Cursor.Position = New Point(640, 512)
+            Hold(300, 0)
+            Pump(500)
+            Assert.Equal(New Point(640, 512), Cursor.Position)
+            sleeper.Kill()
+        End Using
+        WaitFor(Function() Cursor.Position.X > 680)
+    End Sub
 End Class

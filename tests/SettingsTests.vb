@@ -169,3 +169,126 @@ Public Class SettingsTests
         Assert.Equal({"名前を入力してください。", "同じ名前のプロファイルが存在しています。別の名前を指定してください。", "本当にこのプロファイルを削除しますか？"}, Messages)
     End Sub
 End Class
+
+Public Class JoystickTabTests
+    Inherits ProgramTest
+
+    Private Sub Edit(ByVal act As Action(Of WindowSlider.setting))
+        Expect(Of WindowSlider.setting)(Sub(d)
+                                            d.TabControl1.SelectedIndex = 1
+                                            act(d)
+                                        End Sub)
+        Form.設定ToolStripMenuItem.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub EnablingListsTheControllerOrSaysDirectInputFailed()
+        Start(Defaults())
+        Dim refused As Boolean
+        Dim listed As String = Nothing
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Edit(Sub(d)
+                 d.EnabledJoy.Checked = True
+                 refused = Not d.EnabledJoy.Checked
+                 Hold(0, 0)
+                 d.EnabledJoy.Checked = True
+                 d.Button18.PerformClick()
+                 listed = d.DeviceList.SelectedItem.ToString()
+                 d.Button17.PerformClick()
+                 Environment.SetEnvironmentVariable("PATH", "/usr/bin:/bin")
+                 d.Button17.PerformClick()
+                 Environment.SetEnvironmentVariable("PATH", path)
+                 d.Button1.PerformClick()
+             End Sub)
+        Assert.True(refused)
+        Assert.Equal("Virtual Game Controller", listed)
+        Assert.Equal("directinputが初期化できませんでした。", Messages(0))
+        Assert.StartsWith("エラー: ", Messages(1))
+        WaitFor(Function() Logged("joy.cpl").Count > 0)
+        Assert.True(Saved().JoyStickSettings.Enabled)
+        Assert.NotEqual(Guid.Empty, Saved().JoyStickSettings.Device)
+    End Sub
+
+    <Fact>
+    Public Sub CaptureTakesTheHeldButtonAndRefusesOneInUse()
+        Hold(0, 0)
+        Start(Defaults())
+        Dim left As String = Nothing
+        Dim othersBack As Boolean
+        Edit(Sub(d)
+                 d.EnabledJoy.Checked = True
+                 d.Button10.PerformClick()
+                 Hold(0, 0, 9)
+                 Pump(400)
+                 left = d.LeftClick.Text
+                 othersBack = d.Button11.Enabled And d.GroupBox6.Enabled
+                 Hold(0, 0)
+                 d.Button11.PerformClick()
+                 Hold(0, 0, 9)
+                 Pump(400)
+                 Hold(0, 0)
+                 d.Button1.PerformClick()
+             End Sub)
+        Assert.Equal("ボタン: 10", left)
+        Assert.True(othersBack)
+        Assert.Equal({"競合するキーがあるため設定できません。"}, Messages)
+        Assert.Equal(9S, Saved().JoyStickSettings.LeftButton)
+        Assert.Equal(2S, Saved().JoyStickSettings.RightButton)
+        Edit(Sub(d)
+                 d.Button22.PerformClick()
+                 left = d.LeftClick.Text
+                 d.Button1.PerformClick()
+             End Sub)
+        Assert.Equal("ボタン: なし", left)
+        Assert.Equal(-1S, Saved().JoyStickSettings.WheelToggle)
+    End Sub
+
+    <Fact>
+    Public Sub CustomButtonsAreCapturedEditedAndDeleted()
+        Hold(0, 0)
+        Start(Defaults())
+        Dim listed As String = Nothing
+        Edit(Sub(d)
+                 d.EnabledJoy.Checked = True
+                 d.CusBtList.SelectedIndex = 0
+                 d.Button19.PerformClick()
+                 Hold(0, 0, 7)
+                 Pump(400)
+                 Hold(0, 0)
+                 Expect(Of WindowSlider.CustomButtonSetting)(Sub(c)
+                                                                 c.RunProg.Checked = True
+                                                                 c.OK_Button.PerformClick()
+                                                                 c.KeySim.Checked = True
+                                                                 c.Button3.PerformClick()
+                                                                 c.OK_Button.PerformClick()
+                                                             End Sub)
+                 d.Button20.PerformClick()
+                 d.Mode.SelectedIndex = 1
+                 listed = d.CusBtList.Items(0).ToString()
+                 d.CusBtList.SelectedIndex = 1
+                 d.Button19.PerformClick()
+                 Hold(0, 0, 8)
+                 Pump(400)
+                 Hold(0, 0)
+                 Expect(Of WindowSlider.CustomButtonSetting)(Sub(c)
+                                                                 c.WindowModList.SelectedIndex = 4
+                                                                 c.kakunin.Checked = True
+                                                                 c.OK_Button.PerformClick()
+                                                             End Sub)
+                 d.Button20.PerformClick()
+                 d.CusBtList.SelectedIndex = 2
+                 d.Button19.PerformClick()
+                 Hold(0, 0, 10)
+                 Pump(400)
+                 Hold(0, 0)
+                 d.Button21.PerformClick()
+                 d.Button1.PerformClick()
+             End Sub)
+        Assert.Equal("ボタン: 8 : LControlKey + C + なし", listed)
+        Assert.Equal({"プログラムが指定されていません。"}, Messages)
+        Dim buttons() As WindowSlider.CustomButton = Saved().JoyStickSettings.CustomButtons
+        Assert.Equal("7 1 LControlKey C なし 1", String.Join(" ", buttons(0).Button, buttons(0).Flag, buttons(0).Data1, buttons(0).Data2, buttons(0).Data3, buttons(0).Mode))
+        Assert.Equal("8 0 4 True", String.Join(" ", buttons(1).Button, buttons(1).Flag, buttons(1).Data1, buttons(1).Data2))
+        Assert.Equal(-1S, buttons(2).Button)
+    End Sub
+End Class
