@@ -36,6 +36,28 @@ Public Class StartTests
         Assert.Equal(15, Saved().X_Size)
     End Sub
 
+    ''' <summary>
+    ''' Declining ends the process, so the program runs on its own and the answer is clicked.
+    ''' </summary>
+    <Fact>
+    Public Sub SettingsOfAnotherVersionAreKeptWhenTheUserDeclines()
+        Dim old As WindowSlider.GeneralSettings = Defaults()
+        old.FileVersion = "1.0.5"
+        Save(old)
+        IO.Directory.CreateDirectory(IO.Path.Combine(Folder, "Profiles"))
+        Using program As Process = Process.Start(New ProcessStartInfo("mono", "WindowSlider.exe") With {.UseShellExecute = False, .WorkingDirectory = Folder})
+            Dim no As String = ""
+            WaitFor(Function()
+                        no = Command("xdotool search --onlyvisible --name '^No$' | head -1")
+                        Return no <> ""
+                    End Function)
+            Command("xdotool mousemove --window " & no & " 10 10; sleep 0.3; xdotool click 1")
+            Assert.True(program.WaitForExit(10000))
+        End Using
+        Assert.Equal("1.0.5", Saved().FileVersion)
+        Assert.True(IO.Directory.Exists(IO.Path.Combine(Folder, "Profiles")))
+    End Sub
+
     <Fact>
     Public Sub DoubleClickOnTheIconTogglesDisabledAndSavesIt()
         Start(Defaults())

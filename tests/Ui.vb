@@ -245,6 +245,14 @@ Public MustInherit Class ProgramTest
     ''' Ends the started form and its polling thread.
     ''' </summary>
     Private Sub Close()
+        ' The program leaves some dialogs undisposed; Mono would finalize them after the X server
+        ' is gone.
+        SyncLock Answers
+            For Each f As Form In Handled
+                If Not f.IsDisposed Then f.Dispose()
+            Next
+            Handled.Clear()
+        End SyncLock
         If Form Is Nothing Then Return
         Dim getjoy As Threading.Thread = DirectCast(Field(Form, "getjoy"), Threading.Thread)
         If getjoy IsNot Nothing Then getjoy.Abort()
