@@ -60,14 +60,13 @@ Public MustInherit Class ProgramTest
     ''' <summary>
     ''' Starts the program's main form, its default instance, as My.Application shows it.
     ''' </summary>
-    Protected Function Start(Optional ByVal settings As WindowSlider.GeneralSettings = Nothing) As WindowSlider.Form1
+    Protected Sub Start(Optional ByVal settings As WindowSlider.GeneralSettings = Nothing)
         If settings IsNot Nothing Then Save(settings)
         Close()
         WindowSlider.My.MyProject.Forms.Form1 = Nothing
         Form = WindowSlider.My.MyProject.Forms.Form1
         Form.Show()
-        Return Form
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Default settings as the program writes them on its first start, with the version check
@@ -178,12 +177,6 @@ Public MustInherit Class ProgramTest
             p.WaitForExit()
             Return output.Trim()
         End Using
-    End Function
-
-    Protected Shared Function Pending() As Integer
-        SyncLock Answers
-            Return Answers.Count
-        End SyncLock
     End Function
 
     ''' <summary>
