@@ -45,21 +45,17 @@ Public Class CornerTests
 
     <Fact>
     Public Sub ProgramCornerStartsProgPathInItsWorkingFolder()
-        Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
-        Dim program As String = IO.Path.Combine(folder, "corner.sh")
-        IO.File.WriteAllText(program, "#!/bin/sh" & vbLf & "pwd > corner.out" & vbLf)
-        Command("chmod +x " & program)
+        Dim folder As String = ProgramFolder()
         Dim s As WindowSlider.GeneralSettings = Defaults()
         s.UpLeft.Setting = 7
-        s.UpLeft.ProgPath = program
+        s.UpLeft.ProgPath = IO.Path.Combine(folder, "program.sh")
         s.UpLeft.RunOption = 2
         s.UpLeft.WorkingFolder = folder
         s.UpRight.Setting = 7
         s.UpRight.ProgPath = IO.Path.Combine(folder, "missing")
         Start(s)
         Visit(2, 2)
-        WaitFor(Function() IO.File.Exists(IO.Path.Combine(folder, "corner.out")))
-        Assert.Equal(folder, IO.File.ReadAllText(IO.Path.Combine(folder, "corner.out")).Trim())
+        Assert.Equal(folder, RanIn(folder))
         Visit(1277, 3)
         WaitFor(Function() Messages.Count > 0)
         Assert.StartsWith("エラー: ", Messages(0))

@@ -76,17 +76,14 @@ Public Class JoystickTests
 
     <Fact>
     Public Sub CustomButtonsRunWindowActionsKeyChordsAndPrograms()
-        Dim folder As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
-        Dim program As String = IO.Path.Combine(folder, "button.sh")
-        IO.File.WriteAllText(program, "#!/bin/sh" & vbLf & "pwd > button.out" & vbLf)
-        Command("chmod +x " & program)
+        Dim folder As String = ProgramFolder()
         Dim s As WindowSlider.GeneralSettings = Controller()
         Dim buttons() As WindowSlider.CustomButton = s.JoyStickSettings.CustomButtons
         buttons(0) = New WindowSlider.CustomButton With {.Button = 7, .Flag = 0, .Data1 = "1", .Data2 = "False"}
         buttons(1) = New WindowSlider.CustomButton With {.Button = 8, .Flag = 1, .Data1 = "LControlKey", .Data2 = "C", .Data3 = "なし", .Mode = 1}
         buttons(2) = New WindowSlider.CustomButton With {.Button = 9, .Flag = 1, .Data1 = "A", .Data2 = "なし", .Data3 = "なし", .Mode = 0}
         buttons(3) = New WindowSlider.CustomButton With {.Button = 10, .Flag = 1, .Data1 = "B", .Data2 = "なし", .Data3 = "なし", .Mode = 2}
-        buttons(4) = New WindowSlider.CustomButton With {.Button = 11, .Flag = 2, .Data1 = program, .Data2 = "0", .Data3 = folder}
+        buttons(4) = New WindowSlider.CustomButton With {.Button = 11, .Flag = 2, .Data1 = IO.Path.Combine(folder, "program.sh"), .Data2 = "0", .Data3 = folder}
         StartPolled(s)
         Poll(0, 0, 7)
         Poll(0, 0, 7)
@@ -105,8 +102,7 @@ Public Class JoystickTests
                       "user32.keybd_event 65 0 1 0", "user32.keybd_event 65 0 3 0",
                       "user32.keybd_event 66 0 1 0", "user32.keybd_event 66 0 3 0", "user32.keybd_event 66 0 1 0", "user32.keybd_event 66 0 3 0"}, Logged("user32."))
         Poll(0, 0, 11)
-        WaitFor(Function() IO.File.Exists(IO.Path.Combine(folder, "button.out")))
-        Assert.Equal(folder, IO.File.ReadAllText(IO.Path.Combine(folder, "button.out")).Trim())
+        Assert.Equal(folder, RanIn(folder))
     End Sub
 
     <Fact>

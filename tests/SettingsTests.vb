@@ -181,6 +181,15 @@ Public Class JoystickTabTests
         Form.設定ToolStripMenuItem.PerformClick()
     End Sub
 
+    ''' <summary>
+    ''' Presses a controller button and lets it go, giving the dialog's capture timer time to see it.
+    ''' </summary>
+    Private Sub Press(ByVal button As Integer)
+        Hold(0, 0, button)
+        Pump(400)
+        Hold(0, 0)
+    End Sub
+
     <Fact>
     Public Sub EnablingListsTheControllerOrSaysDirectInputFailed()
         Start(Defaults())
@@ -218,15 +227,11 @@ Public Class JoystickTabTests
         Edit(Sub(d)
                  d.EnabledJoy.Checked = True
                  d.Button10.PerformClick()
-                 Hold(0, 0, 9)
-                 Pump(400)
+                 Press(9)
                  left = d.LeftClick.Text
                  othersBack = d.Button11.Enabled And d.GroupBox6.Enabled
-                 Hold(0, 0)
                  d.Button11.PerformClick()
-                 Hold(0, 0, 9)
-                 Pump(400)
-                 Hold(0, 0)
+                 Press(9)
                  d.Button1.PerformClick()
              End Sub)
         Assert.Equal("ボタン: 10", left)
@@ -252,9 +257,7 @@ Public Class JoystickTabTests
                  d.EnabledJoy.Checked = True
                  d.CusBtList.SelectedIndex = 0
                  d.Button19.PerformClick()
-                 Hold(0, 0, 7)
-                 Pump(400)
-                 Hold(0, 0)
+                 Press(7)
                  Expect(Of WindowSlider.CustomButtonSetting)(Sub(c)
                                                                  c.RunProg.Checked = True
                                                                  c.OK_Button.PerformClick()
@@ -267,9 +270,7 @@ Public Class JoystickTabTests
                  listed = d.CusBtList.Items(0).ToString()
                  d.CusBtList.SelectedIndex = 1
                  d.Button19.PerformClick()
-                 Hold(0, 0, 8)
-                 Pump(400)
-                 Hold(0, 0)
+                 Press(8)
                  Expect(Of WindowSlider.CustomButtonSetting)(Sub(c)
                                                                  c.WindowModList.SelectedIndex = 4
                                                                  c.kakunin.Checked = True
@@ -278,9 +279,7 @@ Public Class JoystickTabTests
                  d.Button20.PerformClick()
                  d.CusBtList.SelectedIndex = 2
                  d.Button19.PerformClick()
-                 Hold(0, 0, 10)
-                 Pump(400)
-                 Hold(0, 0)
+                 Press(10)
                  d.Button21.PerformClick()
                  d.Button1.PerformClick()
              End Sub)

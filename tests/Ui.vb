@@ -166,6 +166,24 @@ Public MustInherit Class ProgramTest
     End Sub
 
     ''' <summary>
+    ''' A new folder holding program.sh, a program that writes the folder it runs in to program.out.
+    ''' </summary>
+    Protected Shared Function ProgramFolder() As String
+        Dim created As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        IO.File.WriteAllText(IO.Path.Combine(created, "program.sh"), "#!/bin/sh" & vbLf & "pwd > program.out" & vbLf)
+        Command("chmod +x " & IO.Path.Combine(created, "program.sh"))
+        Return created
+    End Function
+
+    ''' <summary>
+    ''' Waits until program.sh of the folder has run, and returns the folder it ran in.
+    ''' </summary>
+    Protected Shared Function RanIn(ByVal programFolder As String) As String
+        WaitFor(Function() IO.File.Exists(IO.Path.Combine(programFolder, "program.out")))
+        Return IO.File.ReadAllText(IO.Path.Combine(programFolder, "program.out")).Trim()
+    End Function
+
+    ''' <summary>
     ''' Runs a bash command line, as a person would type it, and returns what it printed.
     ''' </summary>
     Protected Shared Function Command(ByVal line As String) As String
