@@ -214,7 +214,9 @@ Public Class Form1
                             ' A sound that cannot be played is ignored so the action still runs.
                             If setting.EnableSoundEffect = True Then
                                 Try
-                                    My.Computer.Audio.Play(setting.SoundEffect)
+                                    Dim sound As New System.Media.SoundPlayer(setting.SoundEffect)
+                                    sound.Load()
+                                    sound.Play()
                                 Catch ex As Exception
                                 End Try
                             End If
@@ -310,7 +312,9 @@ Public Class Form1
 
                             If setting.EnableSoundEffect = True Then
                                 Try
-                                    My.Computer.Audio.Play(setting.SoundEffect)
+                                    Dim sound As New System.Media.SoundPlayer(setting.SoundEffect)
+                                    sound.Load()
+                                    sound.Play()
                                 Catch ex As Exception
                                 End Try
                             End If
@@ -399,7 +403,9 @@ Public Class Form1
 
                             If setting.EnableSoundEffect = True Then
                                 Try
-                                    My.Computer.Audio.Play(setting.SoundEffect)
+                                    Dim sound As New System.Media.SoundPlayer(setting.SoundEffect)
+                                    sound.Load()
+                                    sound.Play()
                                 Catch ex As Exception
                                 End Try
                             End If
@@ -488,7 +494,9 @@ Public Class Form1
 
                             If setting.EnableSoundEffect = True Then
                                 Try
-                                    My.Computer.Audio.Play(setting.SoundEffect)
+                                    Dim sound As New System.Media.SoundPlayer(setting.SoundEffect)
+                                    sound.Load()
+                                    sound.Play()
                                 Catch ex As Exception
                                 End Try
                             End If

@@ -72,6 +72,17 @@ Public Class CornerTests
     End Sub
 
     <Fact>
+    Public Sub CornerWithASoundThatCannotLoadStillRunsItsAction()
+        Dim s As WindowSlider.GeneralSettings = Defaults()
+        s.EnableSoundEffect = True
+        s.SoundEffect = IO.Path.Combine(Folder, "missing.wav")
+        Start(s)
+        Visit(2, 2, 1000)
+        Visit(2, 2, 1000)
+        Assert.Equal({"Shell.MinimizeAll", "Shell.UndoMinimizeALL"}, Logged("Shell."))
+    End Sub
+
+    <Fact>
     Public Sub CornersRestWhileAnExceptionProgramRuns()
         Dim s As WindowSlider.GeneralSettings = Defaults()
         s.EnableException = True
