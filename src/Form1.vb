@@ -1146,6 +1146,9 @@ A:
                 ' PushedCusBT makes an action fire once per press. Mode 2 never sets it, so that
                 ' action repeats on every poll, every 20 ms, while the button is held.
                 If PushedCusBT(count) = False Then
+                    If Not cusbutton.Mode = 2 Then
+                        PushedCusBT(count) = True
+                    End If
                     Select Case cusbutton.Flag
                         Case 0
                             ' Data1 picks a window action numbered like the corner settings.
@@ -1245,9 +1248,6 @@ A:
                             End Try
                             proc.Dispose()
                     End Select
-                    If Not cusbutton.Mode = 2 Then
-                        PushedCusBT(count) = True
-                    End If
                 End If
 
             Else

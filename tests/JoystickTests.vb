@@ -106,6 +106,20 @@ Public Class JoystickTests
     End Sub
 
     <Fact>
+    Public Sub SlowCustomButtonActionRunsOncePerPress()
+        Dim s As WindowSlider.GeneralSettings = Controller()
+        s.JoyStickSettings.CustomButtons(0) = New WindowSlider.CustomButton With {.Button = 7, .Flag = 2, .Data1 = IO.Path.Combine(Folder, "missing"), .Data2 = "0", .Data3 = Folder}
+        Hold(0, 0)
+        Start(s)
+        Hold(0, 0, 7)
+        WaitFor(Function() Messages.Count > 0)
+        Pump(800)
+        Hold(0, 0)
+        Pump(300)
+        Assert.Equal(1, Messages.Count)
+    End Sub
+
+    <Fact>
     Public Sub ShutdownButtonAsksOnThePollingThread()
         Dim s As WindowSlider.GeneralSettings = Controller()
         s.JoyStickSettings.CustomButtons(0) = New WindowSlider.CustomButton With {.Button = 7, .Flag = 0, .Data1 = "4", .Data2 = "True"}
