@@ -27,28 +27,35 @@ Public Class processList
         Dim pArr() As Process = Process.GetProcesses
         If CheckBox1.Checked Then
             For Each p In pArr
-                Dim lvi As New ListViewItem
-                lvi.Text = p.ProcessName
-                ' Rows for processes without a main window get no title subitem.
-                If Not IntPtr.Zero.Equals(p.MainWindowHandle) Then
-                    lvi.SubItems.Add(p.MainWindowTitle)
-                End If
-                ' Id 0 is the System Idle Process and is never listed. With the box checked,
-                ' processes without a main window are dropped too.
-                If Not (p.Id = 0 Or IntPtr.Zero.Equals(p.MainWindowHandle)) Then
-                    ListView1.Items.Add(lvi)
-                End If
+                ' A process that ended since GetProcesses can't be read any more and is left out.
+                Try
+                    Dim lvi As New ListViewItem
+                    lvi.Text = p.ProcessName
+                    ' Rows for processes without a main window get no title subitem.
+                    If Not IntPtr.Zero.Equals(p.MainWindowHandle) Then
+                        lvi.SubItems.Add(p.MainWindowTitle)
+                    End If
+                    ' Id 0 is the System Idle Process and is never listed. With the box checked,
+                    ' processes without a main window are dropped too.
+                    If Not (p.Id = 0 Or IntPtr.Zero.Equals(p.MainWindowHandle)) Then
+                        ListView1.Items.Add(lvi)
+                    End If
+                Catch ex As InvalidOperationException
+                End Try
             Next
         Else
             For Each p In pArr
-                Dim lvi As New ListViewItem
-                lvi.Text = p.ProcessName
-                If Not IntPtr.Zero.Equals(p.MainWindowHandle) Then
-                    lvi.SubItems.Add(p.MainWindowTitle)
-                End If
-                If Not p.Id = 0 Then
-                    ListView1.Items.Add(lvi)
-                End If
+                Try
+                    Dim lvi As New ListViewItem
+                    lvi.Text = p.ProcessName
+                    If Not IntPtr.Zero.Equals(p.MainWindowHandle) Then
+                        lvi.SubItems.Add(p.MainWindowTitle)
+                    End If
+                    If Not p.Id = 0 Then
+                        ListView1.Items.Add(lvi)
+                    End If
+                Catch ex As InvalidOperationException
+                End Try
             Next
         End If
     End Sub
