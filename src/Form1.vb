@@ -194,6 +194,11 @@ Public Class Form1
             Exit Sub
         Else
             If isOK = True And iscanceled = False Then
+                ' Corner actions are skipped while the tray or a session lock has disabled the
+                ' program.
+                If setting.Disabled = True Then
+                    Exit Sub
+                End If
                 ' Corner actions are skipped while Timer2 sees a program from the exception list
                 ' running.
                 If setting.EnableException = True Then

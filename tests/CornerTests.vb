@@ -83,6 +83,18 @@ Public Class CornerTests
     End Sub
 
     <Fact>
+    Public Sub CornersRestWhileDisabledFromTheTray()
+        Start(Defaults())
+        Dim click As New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)
+        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        Visit(2, 2)
+        Assert.Empty(Logged("Shell."))
+        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        Visit(2, 2)
+        Assert.Equal({"Shell.MinimizeAll"}, Logged("Shell."))
+    End Sub
+
+    <Fact>
     Public Sub CornersRestWhileAnExceptionProgramRuns()
         Dim s As WindowSlider.GeneralSettings = Defaults()
         s.EnableException = True
