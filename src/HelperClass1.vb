@@ -50,6 +50,7 @@ Public Class HelperClass1
 
             ' Cleared only after ShowDialog returns, which keeps the guard above closed while the
             ' dialog is open.
+            kakuninDiag.Dispose()
             kakuninDiag = Nothing
         End SyncLock
     End Sub
