@@ -644,8 +644,11 @@ Public Class Form1
             If IO.File.Exists(Application.StartupPath & "\settings.xml") Then
                 Dim serializer As XmlSerializer = New XmlSerializer(GetType(GeneralSettings))
                 Dim fs As FileStream = New FileStream(Application.StartupPath & "\settings.xml", FileMode.Open)
-                setting = DirectCast(serializer.Deserialize(fs), GeneralSettings)
-                fs.Close()
+                Try
+                    setting = DirectCast(serializer.Deserialize(fs), GeneralSettings)
+                Finally
+                    fs.Close()
+                End Try
                 ' Must match the FileVersion written at noset, or every start would offer to
                 ' delete the settings.
                 If setting.FileVersion <> "1.0.6" Then

@@ -535,8 +535,11 @@ Partial Public Class setting
         'データをデシリアライズする
         Dim fstream As New IO.FileStream( _
                 Application.StartupPath & "\Profiles\" & fname & ".xml", IO.FileMode.Open)
-        setting = DirectCast(SerializbleData.Deserialize(fstream), JoyStickSetting)
-        fstream.Close()
+        Try
+            setting = DirectCast(SerializbleData.Deserialize(fstream), JoyStickSetting)
+        Finally
+            fstream.Close()
+        End Try
         a.JoyStickSettings = setting
     End Sub
 

@@ -98,8 +98,11 @@ Partial Public Class setting
         If File.Exists(Application.StartupPath + "\settings.xml") Then
             Ser = New XmlSerializer(GetType(GeneralSettings))
             Stream = New FileStream(Application.StartupPath + "\Settings.xml", FileMode.Open)
-            a = CType(Ser.Deserialize(Stream), GeneralSettings)
-            Stream.Close()
+            Try
+                a = CType(Ser.Deserialize(Stream), GeneralSettings)
+            Finally
+                Stream.Close()
+            End Try
             ' This reads as (FileVersion = "1.0.6") = False, so any version string other than
             ' exactly "1.0.6" triggers the prompt.
             If a.FileVersion = "1.0.6" = False Then
