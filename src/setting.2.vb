@@ -208,13 +208,13 @@ Partial Public Class setting
         ' A drop can carry several files. Each one is checked separately, and non-.exe files are
         ' rejected with a message.
         Dim data() As String = e.Data.GetData(DataFormats.FileDrop, False)
-        If jogai.Items.Count >= 32 Then
-            MsgBox("32個以上登録できません。", MsgBoxStyle.Exclamation)
-            Exit Sub
-        End If
 
         For Each file As String In data
-            If System.IO.Path.GetExtension(file) <> ".exe" Then
+            If jogai.Items.Count >= 32 Then
+                MsgBox("32個以上登録できません。", MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
+            If System.IO.Path.GetExtension(file).ToLower() <> ".exe" Then
                 MsgBox("プログラムファイル(*.exe)以外は登録できません。", MsgBoxStyle.Exclamation)
             Else
                 jogai.Items.Add(System.IO.Path.GetFileNameWithoutExtension(file))

@@ -459,6 +459,10 @@ Partial Public Class setting
     End Sub
 
     Private Sub Button23_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button23.Click
+        If jogai.Items.Count >= 32 Then
+            MsgBox("32個以上登録できません。", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
         Dim proceslist As New processList
         ' WindowProcessOnly is handed to the dialog and stored back only on OK.
         proceslist.CheckBox1.Checked = a.WindowProcessOnly
