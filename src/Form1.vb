@@ -825,8 +825,10 @@ checkversion:
                 getjoy.Start()
             End If
         Else
-            ' The joystick is off, so any polling thread left from a previous load is stopped.
+            ' The joystick is off, so any polling thread left from a previous load is stopped,
+            ' and Timer1 stops retrying a controller that was missing.
             If Not getjoy Is Nothing Then getjoy.Abort()
+            JoyTempDesabled = False
         End If
 
         ' The icon is shown only once setup is done. It is hidden while asking about an old
