@@ -913,6 +913,8 @@ checkversion:
         ' Unused slots have no name, so an empty first slot means nothing was enumerated.
         If devices(0).DviceNAME = Nothing Then Return (False)
         Dim dOI As DeviceObjectInstance
+        ' The device opened by a previous call is released before it is replaced.
+        If Not JSDevice Is Nothing Then JSDevice.Dispose()
         If Not setting.JoyStickSettings.Device = Nothing Then
             Try
                 JSDevice = New Device(setting.JoyStickSettings.Device)

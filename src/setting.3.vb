@@ -65,7 +65,8 @@ Partial Public Class setting
     Private Sub DeviceList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeviceList.SelectedIndexChanged
         a.JoyStickSettings.Enabled = True
         ' Relies on DeviceList index i naming Form1.devices(i), as filled by
-        ' EnabledJoy_CheckedChanged.
+        ' EnabledJoy_CheckedChanged. The device opened before is released first.
+        Form1.JSDevice.Dispose()
         Form1.JSDevice = New Microsoft.DirectX.DirectInput.Device(Form1.devices(DeviceList.SelectedIndex).DeviceGUID)
         Dim doinst As Microsoft.DirectX.DirectInput.DeviceObjectInstance
         For Each doinst In Form1.JSDevice.Objects

@@ -249,6 +249,14 @@ Public Class Device
     Private Shared Function Clamp(ByVal value As Integer, ByVal range As InputRange) As Integer
         Return Math.Max(range.Min, Math.Min(range.Max, value))
     End Function
+
+    ''' <summary>
+    ''' Releases the device; it has to be acquired again before its state can be read.
+    ''' </summary>
+    Public Sub Dispose()
+        StubLog.Write("DirectInput.Device.Dispose")
+        Acquired = False
+    End Sub
 End Class
 
 ' The force-feedback types that Form1.FillEffStruct builds.
