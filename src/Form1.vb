@@ -752,6 +752,7 @@ checkversion:
         If Not target.GetValue("WindowHideman") Is Nothing Then
             startupmenu.Checked = True
         End If
+        target.Close()
 
         ' Values 0 to 5 map from Idle up to RealTime. Other values keep the current priority
         ' class.
@@ -880,12 +881,14 @@ checkversion:
         target = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
         If startupmenu.Checked = True Then
             target.DeleteValue("WindowHideman")
+            target.DeleteSubKey("WindowHideman", False)
             startupmenu.Checked = False
         Else
-            target.CreateSubKey("WindowHideman")
+            target.CreateSubKey("WindowHideman").Close()
             target.SetValue("WindowHideman", """" & Application.ExecutablePath & """")
             startupmenu.Checked = True
         End If
+        target.Close()
     End Sub
 
     ''' <summary>

@@ -72,15 +72,15 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartupMenuAddsAndRemovesTheRunValue()
-        Dim run As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+        Dim run As String = "Software\Microsoft\Windows\CurrentVersion\Run"
         Start(Defaults())
         Form.startupmenu.PerformClick()
-        Assert.Equal("""" & Application.ExecutablePath & """", run.GetValue("WindowHideman"))
+        Assert.Equal("""" & Application.ExecutablePath & """", Registry.CurrentUser.OpenSubKey(run).GetValue("WindowHideman"))
         Assert.True(Form.startupmenu.Checked)
         Start()
         Assert.True(Form.startupmenu.Checked)
         Form.startupmenu.PerformClick()
-        Assert.Null(run.GetValue("WindowHideman"))
+        Assert.Null(Registry.CurrentUser.OpenSubKey(run).GetValue("WindowHideman"))
         Assert.False(Form.startupmenu.Checked)
     End Sub
 
