@@ -242,15 +242,15 @@ Public Class Form1
                                 Case 4
                                     Call shutdownwin()
                                 Case 5
-                                    ' Each key is pressed in order with flag 1 and then released
-                                    ' in the same order with flag 2.
+                                    ' Each key is pressed in order and then released in the
+                                    ' same order with KEYEVENTF_KEYUP.
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(164, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(164, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     Else
                                         Dim proc As Process = New Process()
                                         proc.StartInfo.FileName = setting.UpLeft.ProgPath
@@ -279,12 +279,12 @@ Public Class Form1
                                     End If
                                 Case 6
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(91, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(91, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     End If
                                 Case Else
                                     Dim proc As Process = New Process()
@@ -341,12 +341,12 @@ Public Class Form1
                                     Call shutdownwin()
                                 Case 5
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(164, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(164, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     Else
                                         Dim proc As Process = New Process()
                                         proc.StartInfo.FileName = setting.UpRight.ProgPath
@@ -370,12 +370,12 @@ Public Class Form1
                                     End If
                                 Case 6
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(91, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(91, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     End If
                                 Case Else
                                     Dim proc As Process = New Process()
@@ -432,12 +432,12 @@ Public Class Form1
                                     Call shutdownwin()
                                 Case 5
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(164, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(164, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     Else
                                         Dim proc As Process = New Process()
                                         proc.StartInfo.FileName = setting.DownLeft.ProgPath
@@ -461,12 +461,12 @@ Public Class Form1
                                     End If
                                 Case 6
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(91, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(91, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     End If
                                 Case Else
                                     Dim proc As Process = New Process()
@@ -524,12 +524,12 @@ Public Class Form1
                                     Call shutdownwin()
                                 Case 5
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(164, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(164, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LMenu, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     Else
                                         Dim proc As Process = New Process()
                                         proc.StartInfo.FileName = setting.DownRight.ProgPath
@@ -553,12 +553,12 @@ Public Class Form1
                                     End If
                                 Case 6
                                     If System.Environment.OSVersion.Version.Major = 6 Then
-                                        keybd_event(91, 0, 1, 0)
-                                        keybd_event(162, 0, 1, 0)
-                                        keybd_event(9, 0, 1, 0)
-                                        keybd_event(91, 0, 2, 0)
-                                        keybd_event(162, 0, 2, 0)
-                                        keybd_event(9, 0, 2, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_EXTENDEDKEY, 0)
+                                        keybd_event(Keys.LWin, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.LControlKey, 0, KEYEVENTF_KEYUP, 0)
+                                        keybd_event(Keys.Tab, 0, KEYEVENTF_KEYUP, 0)
                                     End If
                                 Case Else
                                     Dim proc As Process = New Process()
@@ -651,7 +651,7 @@ Public Class Form1
                 End Try
                 ' Must match the FileVersion written at noset, or every start would offer to
                 ' delete the settings.
-                If setting.FileVersion <> "1.0.6" Then
+                If setting.FileVersion <> FILE_VERSION Then
                     NotifyIcon1.Visible = False
                     ' Answering No ends the program without touching any files.
                     If MsgBox("既存の設定ファイルのファイルバージョンが違います。" & vbCrLf & "以前のバージョンから設定の構成が変更されているため、以前の設定は利用できません。" & vbCrLf & "以前の設定及びカスタムボタンプロファイルを削除して起動しますか？" & vbCrLf & vbCrLf & "「はい」をクリックすると、以前の設定及びカスタムボタンプロファイルを削除して起動します。" & vbCrLf & "「いいえ」をクリックすると本ソフトを終了します。", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
@@ -689,7 +689,7 @@ Public Class Form1
         ' Skips the defaults. noset is reached only when no settings file exists.
         GoTo checkversion
 noset:
-        setting.FileVersion = "1.0.6"
+        setting.FileVersion = FILE_VERSION
         setting.UpLeft.Checked = True
         setting.UpLeft.Setting = 0
         setting.UpLeft.ProgPath = ""
@@ -1090,7 +1090,7 @@ checkversion:
                 ' movement.
                 If setting.JoyStickSettings.WheelToggle <> -1 Then
                     If JSButtons(setting.JoyStickSettings.WheelToggle) <> 0 Then
-                        mouse_event(&H800, 0, 0, (JSDevice.CurrentJoystickState.Y / 10 * -1), 0)
+                        mouse_event(MOUSE_WHEEL, 0, 0, (JSDevice.CurrentJoystickState.Y / 10 * -1), 0)
                         GoTo A
                     End If
                 End If
@@ -1116,7 +1116,7 @@ A:
         If Not setting.JoyStickSettings.LeftButton = -1 Then
             If JSButtons(setting.JoyStickSettings.LeftButton) <> 0 Then
                 If PushedButton <> setting.JoyStickSettings.LeftButton Then
-                    mouse_event(&H2, 0, 0, 0, 0)
+                    mouse_event(MOUSE_LEFTDOWN, 0, 0, 0, 0)
                     PushedButton = setting.JoyStickSettings.LeftButton
                 End If
                 GoTo C
@@ -1125,7 +1125,7 @@ A:
         If Not setting.JoyStickSettings.RightButton = -1 Then
             If JSButtons(setting.JoyStickSettings.RightButton) <> 0 Then
                 If PushedButton <> setting.JoyStickSettings.RightButton Then
-                    mouse_event(&H8, 0, 0, 0, 0)
+                    mouse_event(MOUSE_RIGHTDOWN, 0, 0, 0, 0)
                     PushedButton = setting.JoyStickSettings.RightButton
                 End If
                 GoTo C
@@ -1134,7 +1134,7 @@ A:
         If Not setting.JoyStickSettings.CenterButton = -1 Then
             If JSButtons(setting.JoyStickSettings.CenterButton) <> 0 Then
                 If PushedButton <> setting.JoyStickSettings.CenterButton Then
-                    mouse_event(&H20, 0, 0, 0, 0)
+                    mouse_event(MOUSE_MIDDLEDOWN, 0, 0, 0, 0)
                     PushedButton = setting.JoyStickSettings.CenterButton
                 End If
                 GoTo C
@@ -1207,17 +1207,17 @@ A:
                             Dim converter As New Windows.Forms.KeysConverter
                             If cusbutton.Data1 <> "なし" Then
                                 If converter.ConvertFromString(cusbutton.Data1) <> Nothing Then
-                                    keybd_event(CByte(converter.ConvertFromString(cusbutton.Data1)), 0, 1, 0)
+                                    keybd_event(CByte(converter.ConvertFromString(cusbutton.Data1)), 0, KEYEVENTF_EXTENDEDKEY, 0)
                                 End If
                             End If
                             If cusbutton.Data2 <> "なし" Then
                                 If converter.ConvertFromString(cusbutton.Data2) <> Nothing Then
-                                    keybd_event(CByte(converter.ConvertFromString(cusbutton.Data2)), 0, 1, 0)
+                                    keybd_event(CByte(converter.ConvertFromString(cusbutton.Data2)), 0, KEYEVENTF_EXTENDEDKEY, 0)
                                 End If
                             End If
                             If cusbutton.Data3 <> "なし" Then
                                 If converter.ConvertFromString(cusbutton.Data3) <> Nothing Then
-                                    keybd_event(CByte(converter.ConvertFromString(cusbutton.Data3)), 0, 1, 0)
+                                    keybd_event(CByte(converter.ConvertFromString(cusbutton.Data3)), 0, KEYEVENTF_EXTENDEDKEY, 0)
                                 End If
                             End If
                             ' Modes 0 and 2 release each key straight after pressing it, giving a
@@ -1226,17 +1226,17 @@ A:
                             If cusbutton.Mode = 0 Or cusbutton.Mode = 2 Then
                                 If cusbutton.Data1 <> "なし" Then
                                     If converter.ConvertFromString(cusbutton.Data1) <> Nothing Then
-                                        keybd_event(CByte(converter.ConvertFromString(cusbutton.Data1)), 0, 3, 0)
+                                        keybd_event(CByte(converter.ConvertFromString(cusbutton.Data1)), 0, KEYEVENTF_EXTENDEDKEY Or KEYEVENTF_KEYUP, 0)
                                     End If
                                 End If
                                 If cusbutton.Data2 <> "なし" Then
                                     If converter.ConvertFromString(cusbutton.Data2) <> Nothing Then
-                                        keybd_event(CByte(converter.ConvertFromString(cusbutton.Data2)), 0, 3, 0)
+                                        keybd_event(CByte(converter.ConvertFromString(cusbutton.Data2)), 0, KEYEVENTF_EXTENDEDKEY Or KEYEVENTF_KEYUP, 0)
                                     End If
                                 End If
                                 If cusbutton.Data3 <> "なし" Then
                                     If converter.ConvertFromString(cusbutton.Data3) <> Nothing Then
-                                        keybd_event(CByte(converter.ConvertFromString(cusbutton.Data3)), 0, 3, 0)
+                                        keybd_event(CByte(converter.ConvertFromString(cusbutton.Data3)), 0, KEYEVENTF_EXTENDEDKEY Or KEYEVENTF_KEYUP, 0)
                                     End If
                                 End If
                             End If
@@ -1272,17 +1272,17 @@ A:
                     Dim converter As New Windows.Forms.KeysConverter
                     If cusbutton.Data1 <> "なし" Then
                         If converter.ConvertFromString(cusbutton.Data1) <> Nothing Then
-                            keybd_event(CByte(converter.ConvertFromString(cusbutton.Data1)), 0, 2, 0)
+                            keybd_event(CByte(converter.ConvertFromString(cusbutton.Data1)), 0, KEYEVENTF_KEYUP, 0)
                         End If
                     End If
                     If cusbutton.Data2 <> "なし" Then
                         If converter.ConvertFromString(cusbutton.Data2) <> Nothing Then
-                            keybd_event(CByte(converter.ConvertFromString(cusbutton.Data2)), 0, 2, 0)
+                            keybd_event(CByte(converter.ConvertFromString(cusbutton.Data2)), 0, KEYEVENTF_KEYUP, 0)
                         End If
                     End If
                     If cusbutton.Data3 <> "なし" Then
                         If converter.ConvertFromString(cusbutton.Data3) <> Nothing Then
-                            keybd_event(CByte(converter.ConvertFromString(cusbutton.Data3)), 0, 2, 0)
+                            keybd_event(CByte(converter.ConvertFromString(cusbutton.Data3)), 0, KEYEVENTF_KEYUP, 0)
                         End If
                     End If
                 End If
@@ -1294,11 +1294,11 @@ A:
         ' release for whichever one was pressed. -2 matches no button index, since -1 already
         ' means a function is off.
         If PushedButton = setting.JoyStickSettings.LeftButton Then
-            mouse_event(&H4, 0, 0, 0, 0)
+            mouse_event(MOUSE_LEFTUP, 0, 0, 0, 0)
         ElseIf PushedButton = setting.JoyStickSettings.RightButton Then
-            mouse_event(&H10, 0, 0, 0, 0)
+            mouse_event(MOUSE_RIGHTUP, 0, 0, 0, 0)
         ElseIf PushedButton = setting.JoyStickSettings.CenterButton Then
-            mouse_event(&H40, 0, 0, 0, 0)
+            mouse_event(MOUSE_MIDDLEUP, 0, 0, 0, 0)
         End If
         PushedButton = -2
 C:

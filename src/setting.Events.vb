@@ -40,7 +40,7 @@ Partial Public Class setting
         a.JoyStickSettings.Reverse = reverse.Checked
         a.JoyStickSettings.Margin = Margin.SelectedIndex
         a.EnableException = exception.Checked
-        a.FileVersion = "1.0.6"
+        a.FileVersion = FILE_VERSION
         ' The device index assumes DeviceList holds its entries in the same order as
         ' Form1.devices. With no selection, the device is stored as Nothing.
         If DeviceList.SelectedIndex >= 0 Then

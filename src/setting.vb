@@ -115,7 +115,7 @@ Partial Public Class setting
                     Me.Dispose()
                     End
                 End If
-                a.FileVersion = "1.0.6"
+                a.FileVersion = FILE_VERSION
                 ' FileMode.Create truncates the file, and the loaded values are written back under
                 ' the new version.
                 Stream = New FileStream(Application.StartupPath + "\settings.xml", FileMode.Create)
