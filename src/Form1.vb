@@ -914,7 +914,7 @@ checkversion:
         Next D
         devices = deviceArray
         ' Unused slots have no name, so an empty first slot means nothing was enumerated.
-        If devices(0).DviceNAME = Nothing Then Return (False)
+        If devices(0).DviceNAME = Nothing Then Return False
         Dim dOI As DeviceObjectInstance
         ' The device opened by a previous call is released before it is replaced.
         If Not JSDevice Is Nothing Then JSDevice.Dispose()
@@ -927,7 +927,7 @@ checkversion:
         Else
             JSDevice = New Device(devices(0).DeviceGUID)
         End If
-        If IsNothing(JSDevice) Then Return (False)
+        If IsNothing(JSDevice) Then Return False
         JSDevice.SetDataFormat(DeviceDataFormat.Joystick)
         SyncLock JSDevice
             For Each dOI In JSDevice.Objects
@@ -938,7 +938,7 @@ checkversion:
                 End If
             Next dOI
         End SyncLock
-        Return (True)
+        Return True
     End Function
 
     ''' <summary>

@@ -103,9 +103,8 @@ Partial Public Class setting
             Finally
                 Stream.Close()
             End Try
-            ' This reads as (FileVersion = "1.0.6") = False, so any version string other than
-            ' exactly "1.0.6" triggers the prompt.
-            If a.FileVersion = "1.0.6" = False Then
+            ' Any version string other than exactly FILE_VERSION triggers the prompt.
+            If a.FileVersion <> FILE_VERSION Then
                 If MsgBox("既存の設定ファイルのファイルバージョンが違います。" + ControlChars.NewLine + _
                           "このまま続行すると、本ソフトの動作が不安定になったり、予期せぬ動作をする恐れがあります。" + ControlChars.NewLine + ControlChars.NewLine + _
                           "「はい」をクリックすると、この設定ファイルの内容を維持したままファイルバージョンを修正します。" + ControlChars.NewLine + _
@@ -175,9 +174,8 @@ Partial Public Class setting
             ' Clearing first keeps a second load from duplicating entries.
             jogai.Items.Clear()
             For Each s1 In a.Exception
-                ' This reads as (s1 = Nothing) <> True; VB treats Nothing as equal to "", so both
-                ' null and empty entries are skipped.
-                If s1 = Nothing <> True Then
+                ' VB treats Nothing as equal to "", so both null and empty entries are skipped.
+                If s1 <> Nothing Then
                     jogai.Items.Add(s1)
                 End If
             Next
@@ -193,37 +191,37 @@ Partial Public Class setting
             Margin.SelectedIndex = a.JoyStickSettings.Margin
             ' -1 means no button is assigned; stored indices are zero-based and shown one-based,
             ' so index 0 displays as 1.
-            If a.JoyStickSettings.LeftButton = (-1) Then
+            If a.JoyStickSettings.LeftButton = -1 Then
                 LeftClick.Text = "ボタン: なし"
             Else
                 LeftClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.LeftButton + 1)
             End If
-            If a.JoyStickSettings.RightButton = (-1) Then
+            If a.JoyStickSettings.RightButton = -1 Then
                 RightClick.Text = "ボタン: なし"
             Else
                 RightClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.RightButton + 1)
             End If
-            If a.JoyStickSettings.CenterButton = (-1) Then
+            If a.JoyStickSettings.CenterButton = -1 Then
                 CenterClick.Text = "ボタン: なし"
             Else
                 CenterClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.CenterButton + 1)
             End If
-            If a.JoyStickSettings.TurboFunc = (-1) Then
+            If a.JoyStickSettings.TurboFunc = -1 Then
                 Turbo.Text = "ボタン: なし"
             Else
                 Turbo.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.TurboFunc + 1)
             End If
-            If a.JoyStickSettings.SlowFunc = (-1) Then
+            If a.JoyStickSettings.SlowFunc = -1 Then
                 Slow.Text = "ボタン: なし"
             Else
                 Slow.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.SlowFunc + 1)
             End If
-            If a.JoyStickSettings.CenterFunc = (-1) Then
+            If a.JoyStickSettings.CenterFunc = -1 Then
                 Center.Text = "ボタン: なし"
             Else
                 Center.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.CenterFunc + 1)
             End If
-            If a.JoyStickSettings.WheelToggle = (-1) Then
+            If a.JoyStickSettings.WheelToggle = -1 Then
                 Wheel.Text = "ボタン: なし"
             Else
                 Wheel.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.WheelToggle + 1)
@@ -235,7 +233,7 @@ Partial Public Class setting
             ' One combo entry is added per custom button, in order, so a CusBtList index is also
             ' an index into CustomButtons.
             For Each bt In a.JoyStickSettings.CustomButtons
-                If bt.Button <> (-1) Then
+                If bt.Button <> -1 Then
                     s = s + "ボタン: " + Convert.ToString(bt.Button + 1)
                     ' Flag 0 maps Data1 to a fixed action (0 to 6); Data1 outside that range, or
                     ' any other flag, leaves only the button text.
