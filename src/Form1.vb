@@ -1104,8 +1104,7 @@ checkversion:
                     End If
                     ' The move is relative to the current pointer, so a mouse used at the same
                     ' time adds to it.
-                    Dim Point As Point = New Point(Cursor.Position.X + curX, Cursor.Position.Y + curY)
-                    Cursor.Position = Point
+                    Cursor.Position = New Point(Cursor.Position.X + curX, Cursor.Position.Y + curY)
                 End If
             End With
         End SyncLock
@@ -1144,8 +1143,7 @@ A:
         ' screen. Like the mouse buttons, this skips the custom buttons for this poll.
         If Not setting.JoyStickSettings.CenterFunc = -1 Then
             If JSButtons(setting.JoyStickSettings.CenterFunc) <> 0 Then
-                Dim Point As Point = New Point(scrw / 2, scrh / 2)
-                Cursor.Position = Point
+                Cursor.Position = New Point(scrw / 2, scrh / 2)
                 GoTo C
             End If
         End If
@@ -1153,7 +1151,7 @@ A:
         ' count walks CustomButtons and PushedCusBT in step, so PushedCusBT needs at least as many
         ' entries as CustomButtons. A negative Button marks an unused slot and takes the release
         ' branch.
-        Dim cusbutton As New CustomButton
+        Dim cusbutton As CustomButton
         Dim count As Integer = 0
         For Each cusbutton In setting.JoyStickSettings.CustomButtons
             If Not cusbutton.Button < 0 AndAlso JSButtons(cusbutton.Button) <> 0 Then

@@ -13,7 +13,6 @@ Public Class HelperClass1
         End If
 
         kakuninDiag = New ShutdownQuestion()
-        Dim flag As Shutdown.ShutdownFlag
 
         SyncLock kakuninDiag
             If Type = 0 Then
@@ -23,8 +22,7 @@ Public Class HelperClass1
                     kakuninDiag.Label1.Text = "コンピュータをシャットダウンしますか？"
                     If Not kakuninDiag.Visible Then kakuninDiag.ShowDialog()
                 Else
-                    flag = Shutdown.ShutdownFlag.PowerOff
-                    Shutdown.ExitWindows(flag)
+                    Shutdown.ExitWindows(Shutdown.ShutdownFlag.PowerOff)
                 End If
             ElseIf Type = 1 Then
                 '再起動
@@ -33,8 +31,7 @@ Public Class HelperClass1
                     kakuninDiag.Label1.Text = "コンピュータを再起動しますか？"
                     If Not kakuninDiag.Visible Then kakuninDiag.ShowDialog()
                 Else
-                    flag = Shutdown.ShutdownFlag.Reboot
-                    Shutdown.ExitWindows(flag)
+                    Shutdown.ExitWindows(Shutdown.ShutdownFlag.Reboot)
                 End If
             ElseIf Type = 2 Then
                 'ログオフ
@@ -43,8 +40,7 @@ Public Class HelperClass1
                     kakuninDiag.Label1.Text = "ログオフしますか？"
                     If Not kakuninDiag.Visible Then kakuninDiag.ShowDialog()
                 Else
-                    flag = Shutdown.ShutdownFlag.LogOff
-                    Shutdown.ExitWindows(flag)
+                    Shutdown.ExitWindows(Shutdown.ShutdownFlag.LogOff)
                 End If
             End If
 

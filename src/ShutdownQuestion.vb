@@ -7,14 +7,11 @@ Public Class ShutdownQuestion
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Select Case flag
             Case 0
-                Dim p As Shutdown.ShutdownFlag = Shutdown.ShutdownFlag.PowerOff
-                Shutdown.ExitWindows(p)
+                Shutdown.ExitWindows(Shutdown.ShutdownFlag.PowerOff)
             Case 1
-                Dim p As Shutdown.ShutdownFlag = Shutdown.ShutdownFlag.Reboot
-                Shutdown.ExitWindows(p)
+                Shutdown.ExitWindows(Shutdown.ShutdownFlag.Reboot)
             Case 2
-                Dim p As Shutdown.ShutdownFlag = Shutdown.ShutdownFlag.LogOff
-                Shutdown.ExitWindows(p)
+                Shutdown.ExitWindows(Shutdown.ShutdownFlag.LogOff)
         End Select
         ' Hiding rather than closing keeps the form undisposed, so the same instance can be shown
         ' again.

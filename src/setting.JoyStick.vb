@@ -364,7 +364,7 @@ Partial Public Class setting
     ''' 0 and Data1 1 gives "ボタン: 3 : ウィンドウを重ねて表示".
     ''' </summary>
     Public Sub refreshList()
-        Dim ctb As New CustomButton
+        Dim ctb As CustomButton
         Dim tb As String = ""
 
         ' Clear drops the selection, so it is saved here and restored at the end.
@@ -502,8 +502,7 @@ Partial Public Class setting
     ''' Profiles\&lt;fname&gt;.xml. Returns False after showing a message if that fails.
     ''' </summary>
     Public Function SaveProfile(ByVal fname As String) As Boolean
-        Dim setting As New JoyStickSetting
-        setting = a.JoyStickSettings
+        Dim setting As JoyStickSetting = a.JoyStickSettings
         setting.ExceptionPrograms = EnableException.Checked
         setting.Reverse = reverse.Checked
         setting.Device = New Guid
@@ -532,7 +531,7 @@ Partial Public Class setting
     ''' JoyStickSettings is replaced only after deserialisation succeeds.
     ''' </summary>
     Public Sub LoadProfile(ByVal fname As String)
-        Dim setting As New JoyStickSetting
+        Dim setting As JoyStickSetting
 
         'XMLシリアライズできるオブジェクトのTypeを指定してXmlSerializerを作成
         Dim SerializbleData As New XmlSerializer(GetType(JoyStickSetting))
@@ -593,7 +592,7 @@ Partial Public Class setting
         Else
             Wheel.Text = "ボタン: " & a.JoyStickSettings.WheelToggle + 1
         End If
-        Dim ctb As New CustomButton
+        Dim ctb As CustomButton
         Dim tb As String = ""
 
         For Each ctb In a.JoyStickSettings.CustomButtons

@@ -227,8 +227,7 @@ Partial Public Class setting
                 Wheel.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.WheelToggle + 1)
             End If
             Dim s As String
-            ' The new instance is replaced by each loop item; it is never read itself.
-            Dim bt As New CustomButton
+            Dim bt As CustomButton
             s = ""
             ' One combo entry is added per custom button, in order, so a CusBtList index is also
             ' an index into CustomButtons.
