@@ -4,60 +4,60 @@ Partial Public Class setting
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Copies every dialog control into the settings object `a` and writes it to settings.xml
+    ''' Copies every dialog control into settings and writes it to settings.xml
     ''' beside the executable. The selected profile is saved first.
     ''' </summary>
     Public Sub savesetting()
 
         If ProfileList.SelectedIndex > -1 Then SaveProfile(CStr(ProfileList.SelectedItem))
-        a.AutoCheckVersion = CheckNew.Checked
-        a.ApplicationPriority = AppPriority.SelectedIndex
-        a.JSaMPriority = JoyStickPriority.SelectedIndex
-        a.MouseActionPriority = MousePriority.SelectedIndex
-        a.SingleCoreMode = ForceSingleCore.Checked
-        a.SelectedCore = CoreList.SelectedIndex
-        a.SyncValue = SyncBoth.Checked
-        a.UpLeft.Checked = upleft.Checked
-        a.UpLeft.Setting = Me.UpLeftSet.SelectedIndex
-        a.UpLeft.ProgPath = Me.UpLeftprog.Text
-        a.UpRight.Checked = upright.Checked
-        a.UpRight.Setting = Me.UpRightSet.SelectedIndex
-        a.UpRight.ProgPath = Me.UpRightprog.Text
-        a.DownLeft.Checked = downleft.Checked
-        a.DownLeft.Setting = Me.DownLeftSet.SelectedIndex
-        a.DownLeft.ProgPath = Me.DownLeftprog.Text
-        a.DownRight.Checked = downright.Checked
-        a.DownRight.Setting = Me.DownRightSet.SelectedIndex
-        a.DownRight.ProgPath = Me.DownRightprog.Text
-        a.EnableSoundEffect = EnableSE.Checked
-        a.SoundEffect = SEPath.Text
-        a.X_Size = xsize.Value
-        a.Y_Size = ysize.Value
-        a.DelayTime = DelayTime.Value
-        a.JoyStickSettings.Enabled = EnabledJoy.Checked
-        a.Disabled = a.Disabled
-        a.JoyStickSettings.ExceptionPrograms = EnableException.Checked
-        a.JoyStickSettings.Reverse = reverse.Checked
-        a.JoyStickSettings.Margin = Margin.SelectedIndex
-        a.EnableException = exception.Checked
-        a.FileVersion = FILE_VERSION
+        settings.AutoCheckVersion = CheckNew.Checked
+        settings.ApplicationPriority = AppPriority.SelectedIndex
+        settings.JSaMPriority = JoyStickPriority.SelectedIndex
+        settings.MouseActionPriority = MousePriority.SelectedIndex
+        settings.SingleCoreMode = ForceSingleCore.Checked
+        settings.SelectedCore = CoreList.SelectedIndex
+        settings.SyncValue = SyncBoth.Checked
+        settings.UpLeft.Checked = upleft.Checked
+        settings.UpLeft.Setting = Me.UpLeftSet.SelectedIndex
+        settings.UpLeft.ProgPath = Me.UpLeftprog.Text
+        settings.UpRight.Checked = upright.Checked
+        settings.UpRight.Setting = Me.UpRightSet.SelectedIndex
+        settings.UpRight.ProgPath = Me.UpRightprog.Text
+        settings.DownLeft.Checked = downleft.Checked
+        settings.DownLeft.Setting = Me.DownLeftSet.SelectedIndex
+        settings.DownLeft.ProgPath = Me.DownLeftprog.Text
+        settings.DownRight.Checked = downright.Checked
+        settings.DownRight.Setting = Me.DownRightSet.SelectedIndex
+        settings.DownRight.ProgPath = Me.DownRightprog.Text
+        settings.EnableSoundEffect = EnableSE.Checked
+        settings.SoundEffect = SEPath.Text
+        settings.X_Size = xsize.Value
+        settings.Y_Size = ysize.Value
+        settings.DelayTime = DelayTime.Value
+        settings.JoyStickSettings.Enabled = EnabledJoy.Checked
+        settings.Disabled = settings.Disabled
+        settings.JoyStickSettings.ExceptionPrograms = EnableException.Checked
+        settings.JoyStickSettings.Reverse = reverse.Checked
+        settings.JoyStickSettings.Margin = Margin.SelectedIndex
+        settings.EnableException = exception.Checked
+        settings.FileVersion = FILE_VERSION
         ' The device index assumes DeviceList holds its entries in the same order as
         ' Form1.devices. With no selection, the device is stored as Nothing.
         If DeviceList.SelectedIndex >= 0 Then
-            a.JoyStickSettings.Device = Form1.devices(DeviceList.SelectedIndex).DeviceGUID
+            settings.JoyStickSettings.Device = Form1.devices(DeviceList.SelectedIndex).DeviceGUID
         Else
-            a.JoyStickSettings.Device = Nothing
+            settings.JoyStickSettings.Device = Nothing
         End If
-        a.JoyStickSettings.Collection = TrackBar1.Value
+        settings.JoyStickSettings.Collection = TrackBar1.Value
         Dim i As Integer
         ' Walks the whole fixed-length array, not just the list. Slots past the list's end are
         ' cleared, so removed entries don't survive in the file. List items beyond the array
         ' length are not saved.
-        For i = 0 To a.Exception.Length - 1
+        For i = 0 To settings.Exception.Length - 1
             If i < jogai.Items.Count Then
-                a.Exception(i) = jogai.Items.Item(i).ToString
+                settings.Exception(i) = jogai.Items.Item(i).ToString
             Else
-                a.Exception(i) = Nothing
+                settings.Exception(i) = Nothing
             End If
         Next
         Dim ser As New XmlSerializer(GetType(GeneralSettings))
@@ -65,7 +65,7 @@ Partial Public Class setting
         ' FileMode.Create overwrites any existing settings.xml. The file is only closed when
         ' Serialize returns normally.
         Dim fs As New FileStream(Application.StartupPath & "\settings.xml", FileMode.Create)
-        ser.Serialize(fs, a)
+        ser.Serialize(fs, settings)
         fs.Close()
 
 
@@ -344,8 +344,8 @@ Partial Public Class setting
         ' Every custom slot gets an object before loadsetting runs, so the conflict checks in
         ' Timer1_Tick never read a Nothing slot even if loading leaves one unset.
         Dim i As Integer
-        For i = 0 To a.JoyStickSettings.CustomButtons.Length - 1
-            a.JoyStickSettings.CustomButtons(i) = New CustomButton
+        For i = 0 To settings.JoyStickSettings.CustomButtons.Length - 1
+            settings.JoyStickSettings.CustomButtons(i) = New CustomButton
         Next
 
         ' Runs after the inserts so that loaded Setting indices select from the full list.
@@ -482,17 +482,17 @@ Partial Public Class setting
         If Button10.Enabled Then
             ' Each function is compared with every other assignment but itself, so re-pressing the
             ' button a function already has is accepted.
-            If a.JoyStickSettings.RightButton = pressButtons Or _
-               a.JoyStickSettings.CenterButton = pressButtons Or _
-               a.JoyStickSettings.TurboFunc = pressButtons Or _
-               a.JoyStickSettings.SlowFunc = pressButtons Or _
-               a.JoyStickSettings.CenterFunc = pressButtons Or _
-               a.JoyStickSettings.WheelToggle = pressButtons Or _
-               a.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
-               a.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
-               a.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
-               a.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
-               a.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
+            If settings.JoyStickSettings.RightButton = pressButtons Or _
+               settings.JoyStickSettings.CenterButton = pressButtons Or _
+               settings.JoyStickSettings.TurboFunc = pressButtons Or _
+               settings.JoyStickSettings.SlowFunc = pressButtons Or _
+               settings.JoyStickSettings.CenterFunc = pressButtons Or _
+               settings.JoyStickSettings.WheelToggle = pressButtons Or _
+               settings.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
+               settings.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
+               settings.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
+               settings.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
+               settings.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
                 ' The timer is stopped before MsgBox. The message box pumps messages, and the
                 ' timer would otherwise keep ticking and re-enter this handler behind the dialog.
                 Timer1.Stop()
@@ -503,7 +503,7 @@ Partial Public Class setting
                 ' In VB, + binds tighter than &, so the index is shown 1-based. Index 2 displays
                 ' as "ボタン: 3".
                 LeftClick.Text = "ボタン: " & pressButtons + 1
-                a.JoyStickSettings.LeftButton = pressButtons
+                settings.JoyStickSettings.LeftButton = pressButtons
             End If
             ' Reached on success and on conflict alike, so either way the capture ends and the
             ' other controls come back.
@@ -520,17 +520,17 @@ Partial Public Class setting
         End If
 
         If Button11.Enabled Then
-            If a.JoyStickSettings.LeftButton = pressButtons Or _
-                a.JoyStickSettings.CenterButton = pressButtons Or _
-                a.JoyStickSettings.TurboFunc = pressButtons Or _
-                a.JoyStickSettings.SlowFunc = pressButtons Or _
-                a.JoyStickSettings.CenterFunc = pressButtons Or _
-                a.JoyStickSettings.WheelToggle = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
+            If settings.JoyStickSettings.LeftButton = pressButtons Or _
+                settings.JoyStickSettings.CenterButton = pressButtons Or _
+                settings.JoyStickSettings.TurboFunc = pressButtons Or _
+                settings.JoyStickSettings.SlowFunc = pressButtons Or _
+                settings.JoyStickSettings.CenterFunc = pressButtons Or _
+                settings.JoyStickSettings.WheelToggle = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
                 Timer1.Stop()
                 MsgBox("競合するキーがあるため設定できません。", MsgBoxStyle.Exclamation)
 
@@ -538,7 +538,7 @@ Partial Public Class setting
 
 
                 RightClick.Text = "ボタン: " & pressButtons + 1
-                a.JoyStickSettings.RightButton = pressButtons
+                settings.JoyStickSettings.RightButton = pressButtons
 
 
             End If
@@ -556,23 +556,23 @@ Partial Public Class setting
         End If
 
         If Button12.Enabled Then
-            If a.JoyStickSettings.RightButton = pressButtons Or _
-                a.JoyStickSettings.LeftButton = pressButtons Or _
-                a.JoyStickSettings.TurboFunc = pressButtons Or _
-                a.JoyStickSettings.SlowFunc = pressButtons Or _
-                a.JoyStickSettings.CenterFunc = pressButtons Or _
-                a.JoyStickSettings.WheelToggle = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
+            If settings.JoyStickSettings.RightButton = pressButtons Or _
+                settings.JoyStickSettings.LeftButton = pressButtons Or _
+                settings.JoyStickSettings.TurboFunc = pressButtons Or _
+                settings.JoyStickSettings.SlowFunc = pressButtons Or _
+                settings.JoyStickSettings.CenterFunc = pressButtons Or _
+                settings.JoyStickSettings.WheelToggle = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
                 Timer1.Stop()
                 MsgBox("競合するキーがあるため設定できません。", MsgBoxStyle.Exclamation)
             Else
 
 
-                a.JoyStickSettings.CenterButton = pressButtons
+                settings.JoyStickSettings.CenterButton = pressButtons
                 CenterClick.Text = "ボタン: " & pressButtons + 1
             End If
 
@@ -588,24 +588,24 @@ Partial Public Class setting
         End If
 
         If Button13.Enabled Then
-            If a.JoyStickSettings.RightButton = pressButtons Or _
-                a.JoyStickSettings.CenterButton = pressButtons Or _
-                a.JoyStickSettings.LeftButton = pressButtons Or _
-                a.JoyStickSettings.SlowFunc = pressButtons Or _
-                a.JoyStickSettings.CenterFunc = pressButtons Or _
-                a.JoyStickSettings.WheelToggle = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
+            If settings.JoyStickSettings.RightButton = pressButtons Or _
+                settings.JoyStickSettings.CenterButton = pressButtons Or _
+                settings.JoyStickSettings.LeftButton = pressButtons Or _
+                settings.JoyStickSettings.SlowFunc = pressButtons Or _
+                settings.JoyStickSettings.CenterFunc = pressButtons Or _
+                settings.JoyStickSettings.WheelToggle = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
                 Timer1.Stop()
                 MsgBox("競合するキーがあるため設定できません。", MsgBoxStyle.Exclamation)
             Else
 
 
                 Turbo.Text = "ボタン: " & pressButtons + 1
-                a.JoyStickSettings.TurboFunc = pressButtons
+                settings.JoyStickSettings.TurboFunc = pressButtons
 
             End If
 
@@ -622,24 +622,24 @@ Partial Public Class setting
         End If
 
         If Button14.Enabled Then
-            If a.JoyStickSettings.RightButton = pressButtons Or _
-                a.JoyStickSettings.CenterButton = pressButtons Or _
-                a.JoyStickSettings.TurboFunc = pressButtons Or _
-                a.JoyStickSettings.LeftButton = pressButtons Or _
-                a.JoyStickSettings.CenterFunc = pressButtons Or _
-                a.JoyStickSettings.WheelToggle = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
+            If settings.JoyStickSettings.RightButton = pressButtons Or _
+                settings.JoyStickSettings.CenterButton = pressButtons Or _
+                settings.JoyStickSettings.TurboFunc = pressButtons Or _
+                settings.JoyStickSettings.LeftButton = pressButtons Or _
+                settings.JoyStickSettings.CenterFunc = pressButtons Or _
+                settings.JoyStickSettings.WheelToggle = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
                 Timer1.Stop()
                 MsgBox("競合するキーがあるため設定できません。", MsgBoxStyle.Exclamation)
             Else
 
 
                 Slow.Text = "ボタン: " & pressButtons + 1
-                a.JoyStickSettings.SlowFunc = pressButtons
+                settings.JoyStickSettings.SlowFunc = pressButtons
 
             End If
 
@@ -656,24 +656,24 @@ Partial Public Class setting
         End If
 
         If Button15.Enabled Then
-            If a.JoyStickSettings.RightButton = pressButtons Or _
-                a.JoyStickSettings.CenterButton = pressButtons Or _
-                a.JoyStickSettings.TurboFunc = pressButtons Or _
-                a.JoyStickSettings.SlowFunc = pressButtons Or _
-                a.JoyStickSettings.LeftButton = pressButtons Or _
-                a.JoyStickSettings.WheelToggle = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
+            If settings.JoyStickSettings.RightButton = pressButtons Or _
+                settings.JoyStickSettings.CenterButton = pressButtons Or _
+                settings.JoyStickSettings.TurboFunc = pressButtons Or _
+                settings.JoyStickSettings.SlowFunc = pressButtons Or _
+                settings.JoyStickSettings.LeftButton = pressButtons Or _
+                settings.JoyStickSettings.WheelToggle = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
                 Timer1.Stop()
                 MsgBox("競合するキーがあるため設定できません。", MsgBoxStyle.Exclamation)
             Else
 
 
                 Center.Text = "ボタン: " & pressButtons + 1
-                a.JoyStickSettings.CenterFunc = pressButtons
+                settings.JoyStickSettings.CenterFunc = pressButtons
 
             End If
 
@@ -689,22 +689,22 @@ Partial Public Class setting
             Exit Sub
         End If
         If Button16.Enabled Then
-            If a.JoyStickSettings.RightButton = pressButtons Or _
-                a.JoyStickSettings.CenterButton = pressButtons Or _
-                a.JoyStickSettings.TurboFunc = pressButtons Or _
-                a.JoyStickSettings.SlowFunc = pressButtons Or _
-                a.JoyStickSettings.LeftButton = pressButtons Or _
-                a.JoyStickSettings.CenterFunc = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
-                a.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
+            If settings.JoyStickSettings.RightButton = pressButtons Or _
+                settings.JoyStickSettings.CenterButton = pressButtons Or _
+                settings.JoyStickSettings.TurboFunc = pressButtons Or _
+                settings.JoyStickSettings.SlowFunc = pressButtons Or _
+                settings.JoyStickSettings.LeftButton = pressButtons Or _
+                settings.JoyStickSettings.CenterFunc = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(0).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(1).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(2).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(3).Button = pressButtons Or _
+                settings.JoyStickSettings.CustomButtons(4).Button = pressButtons Then
                 Timer1.Stop()
                 MsgBox("競合するキーがあるため設定できません。", MsgBoxStyle.Exclamation)
             Else
                 Wheel.Text = "ボタン: " & pressButtons + 1
-                a.JoyStickSettings.WheelToggle = pressButtons
+                settings.JoyStickSettings.WheelToggle = pressButtons
 
             End If
 
@@ -722,13 +722,13 @@ Partial Public Class setting
         ' This branch compares against the fixed functions only, not against the other custom
         ' slots.
         If Button19.Enabled Then
-            If a.JoyStickSettings.RightButton = pressButtons Or _
-               a.JoyStickSettings.CenterButton = pressButtons Or _
-               a.JoyStickSettings.TurboFunc = pressButtons Or _
-               a.JoyStickSettings.SlowFunc = pressButtons Or _
-               a.JoyStickSettings.LeftButton = pressButtons Or _
-               a.JoyStickSettings.WheelToggle = pressButtons Or _
-               a.JoyStickSettings.CenterFunc = pressButtons Then
+            If settings.JoyStickSettings.RightButton = pressButtons Or _
+               settings.JoyStickSettings.CenterButton = pressButtons Or _
+               settings.JoyStickSettings.TurboFunc = pressButtons Or _
+               settings.JoyStickSettings.SlowFunc = pressButtons Or _
+               settings.JoyStickSettings.LeftButton = pressButtons Or _
+               settings.JoyStickSettings.WheelToggle = pressButtons Or _
+               settings.JoyStickSettings.CenterFunc = pressButtons Then
                 Timer1.Stop()
                 MsgBox("競合するキーがあるため設定できません。", MsgBoxStyle.Exclamation)
             Else
@@ -736,7 +736,7 @@ Partial Public Class setting
                 CusBt.Text = "ボタン: " & pressButtons + 1
                 ' Requires a selection in CusBtList while capturing, because SelectedIndex -1
                 ' would throw here.
-                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button = pressButtons
+                settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button = pressButtons
                 ' Refreshes the list so the new button number shows against the selected custom
                 ' slot.
                 refreshList()

@@ -63,7 +63,7 @@ Partial Public Class setting
     End Sub
 
     Private Sub DeviceList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeviceList.SelectedIndexChanged
-        a.JoyStickSettings.Enabled = True
+        settings.JoyStickSettings.Enabled = True
         ' Relies on DeviceList index i naming Form1.devices(i), as filled by
         ' EnabledJoy_CheckedChanged. The device opened before is released first.
         Form1.JSDevice.Dispose()
@@ -258,20 +258,20 @@ Partial Public Class setting
         End Try
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CusBtList.SelectedIndexChanged
+    Private Sub CusBtList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CusBtList.SelectedIndexChanged
         ' Button -1 means no button is assigned. Buttons are stored zero-based and shown
         ' one-based, so stored 0 shows as "ボタン: 1".
-        If a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button <> -1 Then
-            CusBt.Text = "ボタン: " & CStr(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button + 1)
+        If settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button <> -1 Then
+            CusBt.Text = "ボタン: " & CStr(settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Button + 1)
         Else
             CusBt.Text = "ボタン: なし"
         End If
         ' Flag 0 is a window action, with Data1 holding its index 0 to 6. Flag 1 is a key
         ' combination in Data1 to Data3. Flag 2 is a program path in Data1. Flag -1 is nothing.
         ' Any other value leaves Dousa.Text as it was.
-        Select Case a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
+        Select Case settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
             Case 0
-                Select Case CInt(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
+                Select Case CInt(settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
                     Case 0
                         Dousa.Text = "ウィンドウを最小化/復帰"
                     Case 1
@@ -288,15 +288,15 @@ Partial Public Class setting
                         Dousa.Text = "ログオフ"
                 End Select
             Case 1
-                Dousa.Text = "キー: " & a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 & " + " & a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 & " + " & a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
+                Dousa.Text = "キー: " & settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 & " + " & settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 & " + " & settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
             Case 2
                 ' Only the file name is shown, so "C:\tools\a.exe" appears as "a.exe".
-                Dousa.Text = System.IO.Path.GetFileName(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
+                Dousa.Text = System.IO.Path.GetFileName(settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
             Case -1
                 Dousa.Text = "なし"
         End Select
         ' This fires Mode_SelectedIndexChanged, which writes the same value back to the entry.
-        Mode.SelectedIndex = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode
+        Mode.SelectedIndex = settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode
     End Sub
 
     Private Sub Button20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button20.Click
@@ -309,53 +309,53 @@ Partial Public Class setting
         ctust.Key2.SelectedIndex = 0
         ctust.Key3.SelectedIndex = 0
         ctust.RunOption.SelectedIndex = 0
-        If a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = -1 Then
+        If settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = -1 Then
             ctust.WindowMod.Checked = True
         Else
-            Select Case a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
+            Select Case settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag
                 Case 0
                     ctust.WindowMod.Checked = True
-                    ctust.WindowModList.SelectedIndex = CInt(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
+                    ctust.WindowModList.SelectedIndex = CInt(settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1)
                     ' Data2 holds the checkbox as the text CStr produced in the save branch below,
                     ' read back with CBool.
-                    ctust.kakunin.Checked = CBool(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
+                    ctust.kakunin.Checked = CBool(settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
                 Case 1
                     ctust.KeySim.Checked = True
-                    ctust.Key1.SelectedItem = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
-                    ctust.Key2.SelectedItem = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2
-                    ctust.Key3.SelectedItem = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
+                    ctust.Key1.SelectedItem = settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
+                    ctust.Key2.SelectedItem = settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2
+                    ctust.Key3.SelectedItem = settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
                 Case 2
                     ctust.RunProg.Checked = True
-                    ctust.Prog.Text = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
-                    ctust.RunOption.SelectedIndex = CInt(a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
-                    ctust.WorkingFolder.Text = a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
+                    ctust.Prog.Text = settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1
+                    ctust.RunOption.SelectedIndex = CInt(settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2)
+                    ctust.WorkingFolder.Text = settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3
             End Select
         End If
         ' The entry changes only on OK. Each kind sets all three Data fields, so nothing from a
         ' previous kind is left behind.
         If ctust.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If ctust.WindowMod.Checked = True Then
-                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 0
-                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.WindowModList.SelectedIndex
-                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = CStr(ctust.kakunin.Checked)
-                a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ""
+                settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 0
+                settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.WindowModList.SelectedIndex
+                settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = CStr(ctust.kakunin.Checked)
+                settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ""
             Else
                 If ctust.KeySim.Checked = True Then
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 1
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Key1.SelectedItem
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.Key2.SelectedItem
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.Key3.SelectedItem
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 1
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Key1.SelectedItem
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.Key2.SelectedItem
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.Key3.SelectedItem
                 Else
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 2
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Prog.Text
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.RunOption.SelectedIndex
-                    a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.WorkingFolder.Text
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Flag = 2
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data1 = ctust.Prog.Text
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data2 = ctust.RunOption.SelectedIndex
+                    settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Data3 = ctust.WorkingFolder.Text
                 End If
             End If
             ' The list text is rebuilt first, then the detail labels are redrawn for the same
             ' entry.
             refreshList()
-            ComboBox1_SelectedIndexChanged(sender, e)
+            CusBtList_SelectedIndexChanged(sender, e)
         End If
     End Sub
     ''' <summary>
@@ -370,7 +370,7 @@ Partial Public Class setting
         ' Clear drops the selection, so it is saved here and restored at the end.
         Dim selectedi As Integer = CusBtList.SelectedIndex
         CusBtList.Items.Clear()
-        For Each ctb In a.JoyStickSettings.CustomButtons
+        For Each ctb In settings.JoyStickSettings.CustomButtons
             If ctb.Button <> -1 Then
                 tb = tb & "ボタン: " & ctb.Button + 1
                 Select Case ctb.Flag
@@ -402,7 +402,7 @@ Partial Public Class setting
             CusBtList.Items.Add(tb)
             tb = ""
         Next
-        ' Restoring the selection fires ComboBox1_SelectedIndexChanged, which refreshes the detail
+        ' Restoring the selection fires CusBtList_SelectedIndexChanged, which refreshes the detail
         ' labels.
         CusBtList.SelectedIndex = selectedi
     End Sub
@@ -430,32 +430,32 @@ Partial Public Class setting
     Private Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
         ' Replaces the entry with a new CustomButton. Its default values decide what the list then
         ' shows.
-        a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex) = New CustomButton
+        settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex) = New CustomButton
         refreshList()
     End Sub
 
     Private Sub Mode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mode.SelectedIndexChanged
         ' Writes to whichever entry is selected at the moment, so the mode follows the current
         ' list selection.
-        a.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode = CShort(Mode.SelectedIndex)
+        settings.JoyStickSettings.CustomButtons(CusBtList.SelectedIndex).Mode = CShort(Mode.SelectedIndex)
     End Sub
 
     Private Sub Button22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button22.Click
         ' -1 marks each function as unassigned. This matches the "なし" text that Button26_Click
         ' shows for -1.
-        a.JoyStickSettings.LeftButton = -1
+        settings.JoyStickSettings.LeftButton = -1
         LeftClick.Text = "ボタン: なし"
-        a.JoyStickSettings.RightButton = -1
+        settings.JoyStickSettings.RightButton = -1
         RightClick.Text = "ボタン: なし"
-        a.JoyStickSettings.CenterButton = -1
+        settings.JoyStickSettings.CenterButton = -1
         CenterClick.Text = "ボタン: なし"
-        a.JoyStickSettings.TurboFunc = -1
+        settings.JoyStickSettings.TurboFunc = -1
         Turbo.Text = "ボタン: なし"
-        a.JoyStickSettings.SlowFunc = -1
+        settings.JoyStickSettings.SlowFunc = -1
         Slow.Text = "ボタン: なし"
-        a.JoyStickSettings.CenterFunc = -1
+        settings.JoyStickSettings.CenterFunc = -1
         Center.Text = "ボタン: なし"
-        a.JoyStickSettings.WheelToggle = -1
+        settings.JoyStickSettings.WheelToggle = -1
         Wheel.Text = "ボタン: なし"
     End Sub
 
@@ -466,12 +466,12 @@ Partial Public Class setting
         End If
         Dim proceslist As New processList
         ' WindowProcessOnly is handed to the dialog and stored back only on OK.
-        proceslist.CheckBox1.Checked = a.WindowProcessOnly
+        proceslist.CheckBox1.Checked = settings.WindowProcessOnly
         If proceslist.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Adds the first selected process name. Items.Add does not check for names already in
             ' the list.
             jogai.Items.Add(proceslist.ListView1.SelectedItems.Item(0).Text)
-            a.WindowProcessOnly = proceslist.CheckBox1.Checked
+            settings.WindowProcessOnly = proceslist.CheckBox1.Checked
         End If
         proceslist.Dispose()
     End Sub
@@ -488,13 +488,13 @@ Partial Public Class setting
     End Sub
 
     Private Sub Button24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button24.Click
-        Dim proceslist As New ProfileAddtion
-        If proceslist.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        Dim newProfile As New ProfileAddtion
+        If newProfile.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
         ' SaveProfile returns False on failure, so a name is added only after its file has been
         ' written. Saving under an existing name overwrites the file and adds the name to the list
         ' again.
-        If SaveProfile(proceslist.TextBox1.Text) Then
-            ProfileList.SelectedIndex = ProfileList.Items.Add(proceslist.TextBox1.Text)
+        If SaveProfile(newProfile.TextBox1.Text) Then
+            ProfileList.SelectedIndex = ProfileList.Items.Add(newProfile.TextBox1.Text)
         End If
     End Sub
     ''' <summary>
@@ -502,7 +502,7 @@ Partial Public Class setting
     ''' Profiles\&lt;fname&gt;.xml. Returns False after showing a message if that fails.
     ''' </summary>
     Public Function SaveProfile(ByVal fname As String) As Boolean
-        Dim setting As JoyStickSetting = a.JoyStickSettings
+        Dim setting As JoyStickSetting = settings.JoyStickSettings
         setting.ExceptionPrograms = EnableException.Checked
         setting.Reverse = reverse.Checked
         setting.Device = New Guid
@@ -544,7 +544,7 @@ Partial Public Class setting
         Finally
             fstream.Close()
         End Try
-        a.JoyStickSettings = setting
+        settings.JoyStickSettings = setting
     End Sub
 
     ''' <summary>
@@ -555,47 +555,47 @@ Partial Public Class setting
             LoadProfile(CStr(ProfileList.SelectedItem))
         End If
         CusBtList.Items.Clear()
-        reverse.Checked = a.JoyStickSettings.Reverse
+        reverse.Checked = settings.JoyStickSettings.Reverse
         ' Each function shows "なし" for -1, and otherwise its zero-based button plus one.
-        If a.JoyStickSettings.LeftButton = -1 Then
+        If settings.JoyStickSettings.LeftButton = -1 Then
             LeftClick.Text = "ボタン: なし"
         Else
-            LeftClick.Text = "ボタン: " & a.JoyStickSettings.LeftButton + 1
+            LeftClick.Text = "ボタン: " & settings.JoyStickSettings.LeftButton + 1
         End If
-        If a.JoyStickSettings.RightButton = -1 Then
+        If settings.JoyStickSettings.RightButton = -1 Then
             RightClick.Text = "ボタン: なし"
         Else
-            RightClick.Text = "ボタン: " & a.JoyStickSettings.RightButton + 1
+            RightClick.Text = "ボタン: " & settings.JoyStickSettings.RightButton + 1
         End If
-        If a.JoyStickSettings.CenterButton = -1 Then
+        If settings.JoyStickSettings.CenterButton = -1 Then
             CenterClick.Text = "ボタン: なし"
         Else
-            CenterClick.Text = "ボタン: " & a.JoyStickSettings.CenterButton + 1
+            CenterClick.Text = "ボタン: " & settings.JoyStickSettings.CenterButton + 1
         End If
-        If a.JoyStickSettings.TurboFunc = -1 Then
+        If settings.JoyStickSettings.TurboFunc = -1 Then
             Turbo.Text = "ボタン: なし"
         Else
-            Turbo.Text = "ボタン: " & a.JoyStickSettings.TurboFunc + 1
+            Turbo.Text = "ボタン: " & settings.JoyStickSettings.TurboFunc + 1
         End If
-        If a.JoyStickSettings.SlowFunc = -1 Then
+        If settings.JoyStickSettings.SlowFunc = -1 Then
             Slow.Text = "ボタン: なし"
         Else
-            Slow.Text = "ボタン: " & a.JoyStickSettings.SlowFunc + 1
+            Slow.Text = "ボタン: " & settings.JoyStickSettings.SlowFunc + 1
         End If
-        If a.JoyStickSettings.CenterFunc = -1 Then
+        If settings.JoyStickSettings.CenterFunc = -1 Then
             Center.Text = "ボタン: なし"
         Else
-            Center.Text = "ボタン: " & a.JoyStickSettings.CenterFunc + 1
+            Center.Text = "ボタン: " & settings.JoyStickSettings.CenterFunc + 1
         End If
-        If a.JoyStickSettings.WheelToggle = -1 Then
+        If settings.JoyStickSettings.WheelToggle = -1 Then
             Wheel.Text = "ボタン: なし"
         Else
-            Wheel.Text = "ボタン: " & a.JoyStickSettings.WheelToggle + 1
+            Wheel.Text = "ボタン: " & settings.JoyStickSettings.WheelToggle + 1
         End If
         Dim ctb As CustomButton
         Dim tb As String = ""
 
-        For Each ctb In a.JoyStickSettings.CustomButtons
+        For Each ctb In settings.JoyStickSettings.CustomButtons
             If ctb.Button <> -1 Then
                 tb = tb & "ボタン: " & ctb.Button + 1
                 Select Case ctb.Flag
@@ -628,13 +628,13 @@ Partial Public Class setting
             tb = ""
         Next
         ' Needs at least one CustomButtons entry. Selecting it fires
-        ' ComboBox1_SelectedIndexChanged, which fills the detail labels.
+        ' CusBtList_SelectedIndexChanged, which fills the detail labels.
         CusBtList.SelectedIndex = 0
         ' TrackBar.Value throws if the stored value lies outside the trackbar's Minimum to
         ' Maximum.
-        TrackBar1.Value = a.JoyStickSettings.Collection
-        EnableException.Checked = a.JoyStickSettings.ExceptionPrograms
-        a.SelectedProfile = CStr(ProfileList.SelectedItem)
+        TrackBar1.Value = settings.JoyStickSettings.Collection
+        EnableException.Checked = settings.JoyStickSettings.ExceptionPrograms
+        settings.SelectedProfile = CStr(ProfileList.SelectedItem)
     End Sub
 
     ''' <summary>
@@ -644,44 +644,44 @@ Partial Public Class setting
     ''' </summary>
     Private Sub Button29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = a.UpRight.RunOption
-        st.WorkingFolder.Text = a.UpRight.WorkingFolder
+        st.RunOption.SelectedIndex = settings.UpRight.RunOption
+        st.WorkingFolder.Text = settings.UpRight.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            a.UpRight.RunOption = st.RunOption.SelectedIndex
-            a.UpRight.WorkingFolder = st.WorkingFolder.Text
+            settings.UpRight.RunOption = st.RunOption.SelectedIndex
+            settings.UpRight.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub
 
     Private Sub Button27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button27.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = a.UpLeft.RunOption
-        st.WorkingFolder.Text = a.UpLeft.WorkingFolder
+        st.RunOption.SelectedIndex = settings.UpLeft.RunOption
+        st.WorkingFolder.Text = settings.UpLeft.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            a.UpLeft.RunOption = st.RunOption.SelectedIndex
-            a.UpLeft.WorkingFolder = st.WorkingFolder.Text
+            settings.UpLeft.RunOption = st.RunOption.SelectedIndex
+            settings.UpLeft.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub
 
     Private Sub Button28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = a.DownRight.RunOption
-        st.WorkingFolder.Text = a.DownRight.WorkingFolder
+        st.RunOption.SelectedIndex = settings.DownRight.RunOption
+        st.WorkingFolder.Text = settings.DownRight.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            a.DownRight.RunOption = st.RunOption.SelectedIndex
-            a.DownRight.WorkingFolder = st.WorkingFolder.Text
+            settings.DownRight.RunOption = st.RunOption.SelectedIndex
+            settings.DownRight.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub
 
     Private Sub Button30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button30.Click
         Dim st As New MouseSetting
-        st.RunOption.SelectedIndex = a.DownLeft.RunOption
-        st.WorkingFolder.Text = a.DownLeft.WorkingFolder
+        st.RunOption.SelectedIndex = settings.DownLeft.RunOption
+        st.WorkingFolder.Text = settings.DownLeft.WorkingFolder
         If st.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            a.DownLeft.RunOption = st.RunOption.SelectedIndex
-            a.DownLeft.WorkingFolder = st.WorkingFolder.Text
+            settings.DownLeft.RunOption = st.RunOption.SelectedIndex
+            settings.DownLeft.WorkingFolder = st.WorkingFolder.Text
         End If
         st.Dispose()
     End Sub

@@ -69,7 +69,7 @@ Partial Public Class setting
     ''' The settings this dialog edits: loadsetting reads them from settings.xml and savesetting
     ''' writes them back.
     ''' </summary>
-    Dim a As GeneralSettings = New GeneralSettings
+    Dim settings As GeneralSettings = New GeneralSettings
 
     ''' <summary>
     ''' Fills the form from settings.xml; without that file, only the profile list and the corner
@@ -99,12 +99,12 @@ Partial Public Class setting
             Ser = New XmlSerializer(GetType(GeneralSettings))
             Stream = New FileStream(Application.StartupPath + "\Settings.xml", FileMode.Open)
             Try
-                a = CType(Ser.Deserialize(Stream), GeneralSettings)
+                settings = CType(Ser.Deserialize(Stream), GeneralSettings)
             Finally
                 Stream.Close()
             End Try
             ' Any version string other than exactly FILE_VERSION triggers the prompt.
-            If a.FileVersion <> FILE_VERSION Then
+            If settings.FileVersion <> FILE_VERSION Then
                 If MsgBox("既存の設定ファイルのファイルバージョンが違います。" + ControlChars.NewLine + _
                           "このまま続行すると、本ソフトの動作が不安定になったり、予期せぬ動作をする恐れがあります。" + ControlChars.NewLine + ControlChars.NewLine + _
                           "「はい」をクリックすると、この設定ファイルの内容を維持したままファイルバージョンを修正します。" + ControlChars.NewLine + _
@@ -114,27 +114,27 @@ Partial Public Class setting
                     Me.Dispose()
                     End
                 End If
-                a.FileVersion = FILE_VERSION
+                settings.FileVersion = FILE_VERSION
                 ' FileMode.Create truncates the file, and the loaded values are written back under
                 ' the new version.
                 Stream = New FileStream(Application.StartupPath + "\settings.xml", FileMode.Create)
-                Ser.Serialize(Stream, a)
+                Ser.Serialize(Stream, settings)
                 Stream.Close()
             End If
             For i = 0 To Environment.ProcessorCount - 1
                 CoreList.Items.Add("Core " + Convert.ToString(i))
             Next
-            CheckNew.Checked = a.AutoCheckVersion
+            CheckNew.Checked = settings.AutoCheckVersion
             ' Saved priority indices must lie within each combo's item count, or setting
             ' SelectedIndex throws.
-            AppPriority.SelectedIndex = a.ApplicationPriority
-            MousePriority.SelectedIndex = a.MouseActionPriority
-            JoyStickPriority.SelectedIndex = a.JSaMPriority
-            CoreList.SelectedIndex = a.SelectedCore
-            If a.SingleCoreMode Then
+            AppPriority.SelectedIndex = settings.ApplicationPriority
+            MousePriority.SelectedIndex = settings.MouseActionPriority
+            JoyStickPriority.SelectedIndex = settings.JSaMPriority
+            CoreList.SelectedIndex = settings.SelectedCore
+            If settings.SingleCoreMode Then
                 ' Single-core mode shows as on when the machine has more than one processor, or
                 ' when the saved core is not below the processor count.
-                If Environment.ProcessorCount > 1 Or Environment.ProcessorCount <= a.SelectedCore Then
+                If Environment.ProcessorCount > 1 Or Environment.ProcessorCount <= settings.SelectedCore Then
                     ForceSingleCore.Checked = True
                     professionalSetting.Enabled = True
                 Else
@@ -145,35 +145,35 @@ Partial Public Class setting
                 ForceSingleCore.Checked = False
                 professionalSetting.Enabled = False
             End If
-            SyncBoth.Checked = a.SyncValue
+            SyncBoth.Checked = settings.SyncValue
             Dim s1 As String
             ' SelectedProfile must be stored in that same form (no folder, no .xml) to match a
             ' list entry.
-            ProfileList.SelectedItem = a.SelectedProfile
-            UpRightSet.SelectedIndex = a.UpRight.Setting
-            UpRightprog.Text = a.UpRight.ProgPath
-            upright.Checked = a.UpRight.Checked
-            UpLeftSet.SelectedIndex = a.UpLeft.Setting
-            UpLeftprog.Text = a.UpLeft.ProgPath
-            upleft.Checked = a.UpLeft.Checked
-            DownRightSet.SelectedIndex = a.DownRight.Setting
-            DownRightprog.Text = a.DownRight.ProgPath
-            downright.Checked = a.DownRight.Checked
-            DownLeftSet.SelectedIndex = a.DownLeft.Setting
-            DownLeftprog.Text = a.DownLeft.ProgPath
-            downleft.Checked = a.DownLeft.Checked
-            EnableSE.Checked = a.EnableSoundEffect
-            SEPath.Text = a.SoundEffect
+            ProfileList.SelectedItem = settings.SelectedProfile
+            UpRightSet.SelectedIndex = settings.UpRight.Setting
+            UpRightprog.Text = settings.UpRight.ProgPath
+            upright.Checked = settings.UpRight.Checked
+            UpLeftSet.SelectedIndex = settings.UpLeft.Setting
+            UpLeftprog.Text = settings.UpLeft.ProgPath
+            upleft.Checked = settings.UpLeft.Checked
+            DownRightSet.SelectedIndex = settings.DownRight.Setting
+            DownRightprog.Text = settings.DownRight.ProgPath
+            downright.Checked = settings.DownRight.Checked
+            DownLeftSet.SelectedIndex = settings.DownLeft.Setting
+            DownLeftprog.Text = settings.DownLeft.ProgPath
+            downleft.Checked = settings.DownLeft.Checked
+            EnableSE.Checked = settings.EnableSoundEffect
+            SEPath.Text = settings.SoundEffect
             ' Setting Checked raises CheckedChanged only when the value changes, so the handler is
             ' called directly to sync dependent controls; handlers must accept Nothing arguments.
             EnableSE_CheckedChanged(Nothing, Nothing)
-            xsize.Value = a.X_Size
-            ysize.Value = a.Y_Size
-            DelayTime.Value = a.DelayTime
-            exception.Checked = a.EnableException
+            xsize.Value = settings.X_Size
+            ysize.Value = settings.Y_Size
+            DelayTime.Value = settings.DelayTime
+            exception.Checked = settings.EnableException
             ' Clearing first keeps a second load from duplicating entries.
             jogai.Items.Clear()
-            For Each s1 In a.Exception
+            For Each s1 In settings.Exception
                 ' VB treats Nothing as equal to "", so both null and empty entries are skipped.
                 If s1 <> Nothing Then
                     jogai.Items.Add(s1)
@@ -185,53 +185,53 @@ Partial Public Class setting
             upright_CheckedChanged(Nothing, Nothing)
             downleft_CheckedChanged(Nothing, Nothing)
             downright_CheckedChanged(Nothing, Nothing)
-            GroupBox1.Enabled = a.JoyStickSettings.Enabled
-            EnabledJoy.Checked = a.JoyStickSettings.Enabled
-            reverse.Checked = a.JoyStickSettings.Reverse
-            Margin.SelectedIndex = a.JoyStickSettings.Margin
+            GroupBox1.Enabled = settings.JoyStickSettings.Enabled
+            EnabledJoy.Checked = settings.JoyStickSettings.Enabled
+            reverse.Checked = settings.JoyStickSettings.Reverse
+            Margin.SelectedIndex = settings.JoyStickSettings.Margin
             ' -1 means no button is assigned; stored indices are zero-based and shown one-based,
             ' so index 0 displays as 1.
-            If a.JoyStickSettings.LeftButton = -1 Then
+            If settings.JoyStickSettings.LeftButton = -1 Then
                 LeftClick.Text = "ボタン: なし"
             Else
-                LeftClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.LeftButton + 1)
+                LeftClick.Text = "ボタン: " + Convert.ToString(settings.JoyStickSettings.LeftButton + 1)
             End If
-            If a.JoyStickSettings.RightButton = -1 Then
+            If settings.JoyStickSettings.RightButton = -1 Then
                 RightClick.Text = "ボタン: なし"
             Else
-                RightClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.RightButton + 1)
+                RightClick.Text = "ボタン: " + Convert.ToString(settings.JoyStickSettings.RightButton + 1)
             End If
-            If a.JoyStickSettings.CenterButton = -1 Then
+            If settings.JoyStickSettings.CenterButton = -1 Then
                 CenterClick.Text = "ボタン: なし"
             Else
-                CenterClick.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.CenterButton + 1)
+                CenterClick.Text = "ボタン: " + Convert.ToString(settings.JoyStickSettings.CenterButton + 1)
             End If
-            If a.JoyStickSettings.TurboFunc = -1 Then
+            If settings.JoyStickSettings.TurboFunc = -1 Then
                 Turbo.Text = "ボタン: なし"
             Else
-                Turbo.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.TurboFunc + 1)
+                Turbo.Text = "ボタン: " + Convert.ToString(settings.JoyStickSettings.TurboFunc + 1)
             End If
-            If a.JoyStickSettings.SlowFunc = -1 Then
+            If settings.JoyStickSettings.SlowFunc = -1 Then
                 Slow.Text = "ボタン: なし"
             Else
-                Slow.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.SlowFunc + 1)
+                Slow.Text = "ボタン: " + Convert.ToString(settings.JoyStickSettings.SlowFunc + 1)
             End If
-            If a.JoyStickSettings.CenterFunc = -1 Then
+            If settings.JoyStickSettings.CenterFunc = -1 Then
                 Center.Text = "ボタン: なし"
             Else
-                Center.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.CenterFunc + 1)
+                Center.Text = "ボタン: " + Convert.ToString(settings.JoyStickSettings.CenterFunc + 1)
             End If
-            If a.JoyStickSettings.WheelToggle = -1 Then
+            If settings.JoyStickSettings.WheelToggle = -1 Then
                 Wheel.Text = "ボタン: なし"
             Else
-                Wheel.Text = "ボタン: " + Convert.ToString(a.JoyStickSettings.WheelToggle + 1)
+                Wheel.Text = "ボタン: " + Convert.ToString(settings.JoyStickSettings.WheelToggle + 1)
             End If
             Dim s As String
             Dim bt As CustomButton
             s = ""
             ' One combo entry is added per custom button, in order, so a CusBtList index is also
             ' an index into CustomButtons.
-            For Each bt In a.JoyStickSettings.CustomButtons
+            For Each bt In settings.JoyStickSettings.CustomButtons
                 If bt.Button <> -1 Then
                     s = s + "ボタン: " + Convert.ToString(bt.Button + 1)
                     ' Flag 0 maps Data1 to a fixed action (0 to 6); Data1 outside that range, or
@@ -271,8 +271,8 @@ Partial Public Class setting
             ' SelectedIndex = 0 throws if CustomButtons was empty, because the combo then has no
             ' items.
             CusBtList.SelectedIndex = 0
-            TrackBar1.Value = a.JoyStickSettings.Collection
-            EnableException.Checked = a.JoyStickSettings.ExceptionPrograms
+            TrackBar1.Value = settings.JoyStickSettings.Collection
+            EnableException.Checked = settings.JoyStickSettings.ExceptionPrograms
             EnabledJoy_CheckedChanged(Nothing, Nothing)
         End If
     End Sub
