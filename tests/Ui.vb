@@ -70,7 +70,7 @@ Public MustInherit Class ProgramTest
 
     ''' <summary>
     ''' Default settings as the program writes them on its first start, with the version check
-    ''' off and no sound, for tests of other jobs.
+    ''' off and no sound, for the tests of other features.
     ''' </summary>
     Protected Shared Function Defaults() As WindowSlider.GeneralSettings
         Dim s As New WindowSlider.GeneralSettings With {.FileVersion = "1.0.6", .X_Size = 15, .Y_Size = 15, .AutoCheckVersion = False}
