@@ -25,7 +25,7 @@ Public Class Form1
         Public effectSelected As EffectObject
         ReadOnly Property InfoName() As String
             Get
-                Return info.Name.ToString
+                Return info.Name
             End Get
         End Property
     End Structure
@@ -931,7 +931,7 @@ checkversion:
         JSDevice.SetDataFormat(DeviceDataFormat.Joystick)
         SyncLock JSDevice
             For Each dOI In JSDevice.Objects
-                If (dOI.ObjectId And CInt(DeviceObjectTypeFlags.Axis)) <> 0 Then
+                If (dOI.ObjectId And DeviceObjectTypeFlags.Axis) <> 0 Then
                     ' Every axis is set to -500..500. The dead zone table, the speed scaling and
                     ' the wheel delta all assume this range.
                     JSDevice.Properties.SetRange(ParameterHow.ById, dOI.ObjectId, New InputRange(-500, 500))
