@@ -85,11 +85,10 @@ Public Class CornerTests
     <Fact>
     Public Sub CornersRestWhileDisabledFromTheTray()
         Start(Defaults())
-        Dim click As New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)
-        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        DoubleClickIcon()
         Visit(2, 2)
         Assert.Empty(Logged("Shell."))
-        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        DoubleClickIcon()
         Visit(2, 2)
         Assert.Equal({"Shell.MinimizeAll"}, Logged("Shell."))
     End Sub

@@ -61,11 +61,10 @@ Public Class StartTests
     <Fact>
     Public Sub DoubleClickOnTheIconTogglesDisabledAndSavesIt()
         Start(Defaults())
-        Dim click As New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)
-        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        DoubleClickIcon()
         Assert.True(Saved().Disabled)
         Assert.Equal("Window Hideman - 無効", Form.NotifyIcon1.Text)
-        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, click)
+        DoubleClickIcon()
         Assert.False(Saved().Disabled)
         Assert.Equal("Window Hideman", Form.NotifyIcon1.Text)
     End Sub

@@ -198,6 +198,13 @@ Public MustInherit Class ProgramTest
     End Function
 
     ''' <summary>
+    ''' Double-clicks the tray icon with the left button, which turns the program off or on.
+    ''' </summary>
+    Protected Sub DoubleClickIcon()
+        Run(Form, "NotifyIcon1_MouseDoubleClick", Form.NotifyIcon1, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+    End Sub
+
+    ''' <summary>
     ''' Calls a member of the program that its own events call, such as a timer's Tick handler.
     ''' </summary>
     Protected Shared Function Run(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
